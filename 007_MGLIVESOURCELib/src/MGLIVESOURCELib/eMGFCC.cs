@@ -1,0 +1,29 @@
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+
+namespace MGLIVESOURCELib
+{
+	/// <summary>
+	/// Values are passed to the COM library as-is, so none may be changed or renumbered.
+	/// </summary>
+	[TypeIdentifier("949d5ee5-c20c-4adc-9302-1ab13df47c95", "MGLIVESOURCELib.eMGFCC")]
+	public enum eMGFCC
+	{
+		eMGFCC_RGB24 = -466162819,
+		eMGFCC_RGB32 = -466162818,
+		eMGFCC_NoVideo = -1,
+		/// <summary>
+		/// Takes no explicit value, so it becomes 0, one more than eMGFCC_NoVideo.
+		/// </summary>
+		eMGFCC_Default,
+		eMGFCC_r210 = 808530546,
+		eMGFCC_v210 = 808530550,
+		eMGFCC_I420 = 808596553,
+		eMGFCC_YV12 = 842094169,
+		eMGFCC_YUY2 = 844715353,
+		eMGFCC_HDYC = 1129923656,
+		eMGFCC_YVYU = 1431918169,
+		eMGFCC_UYVY = 1498831189,
+		eMGFCC_ARGB32 = 2000460480
+	}
+}

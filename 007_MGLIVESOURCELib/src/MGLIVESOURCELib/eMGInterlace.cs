@@ -1,0 +1,17 @@
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+
+namespace MGLIVESOURCELib
+{
+	[TypeIdentifier("949d5ee5-c20c-4adc-9302-1ab13df47c95", "MGLIVESOURCELib.eMGInterlace")]
+	public enum eMGInterlace
+	{
+		/// <summary>
+		/// Numbered 0 to 3 by declaration order, so the order must match the library.
+		/// </summary>
+		eMGI_Default,
+		eMGI_Field1First,
+		eMGI_Field2First,
+		eMGI_Progressive
+	}
+}
