@@ -12,7 +12,7 @@ namespace TestKit
     /// dialogs, so that a message box or a file dialog shown by the code under test never hangs a run.
     /// Message box texts are recorded in Messages; file dialogs take the next queued answer (or cancel).
     /// </summary>
-    public static class Ui
+    public static partial class Ui
     {
         public static readonly List<string> Messages = new List<string>();
         static readonly Queue<string> m_queueFiles = new Queue<string>();
