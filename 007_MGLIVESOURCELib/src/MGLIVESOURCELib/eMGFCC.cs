@@ -6,7 +6,6 @@ namespace MGLIVESOURCELib
 	/// <summary>
 	/// Values are passed to the COM library as-is, so none may be changed or renumbered.
 	/// </summary>
-	[TypeIdentifier("949d5ee5-c20c-4adc-9302-1ab13df47c95", "MGLIVESOURCELib.eMGFCC")]
 	public enum eMGFCC
 	{
 		eMGFCC_RGB24 = -466162819,

@@ -3,7 +3,6 @@ using System.Runtime.InteropServices;
 
 namespace MGLIVESOURCELib
 {
-	[TypeIdentifier("949d5ee5-c20c-4adc-9302-1ab13df47c95", "MGLIVESOURCELib.eMGInterlace")]
 	public enum eMGInterlace
 	{
 		/// <summary>
