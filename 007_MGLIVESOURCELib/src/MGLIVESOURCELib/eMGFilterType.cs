@@ -10,6 +10,9 @@ namespace MGLIVESOURCELib
 	{
 		eMGFT_Audio,
 		eMGFT_Video,
-		eMGFT_Both
+		eMGFT_Both,
+		// Other samples' spellings: a character generator is a video effect.
+		eMGLS_FT_Effect = eMGFT_Video,
+		eMGFilterType_CharGen = eMGFT_Video
 	}
 }
