@@ -2082,7 +2082,7 @@ namespace MGLiveSourceTSE
                     }
 
 					((MGTIMESHIFTLib.ITSESink)m_objTSESink).SetMemoryBufferSize((int)(numericMemory.Value) * 1024 * 1024);
-                    ((MGTIMESHIFTLib.ITSESink)m_objTSESink).SetStorageParam((double)(checkBoxMemoryOnly.Checked ? 0 : (int)(numericMaxSize.Value)), 0, MGTIMESHIFTLib.eTimeShiftUnits.eTSS_MB);
+                    ((MGTIMESHIFTLib.ITSESink)m_objTSESink).SetStorageParam((double)(checkBoxMemoryOnly.Checked ? 0 : (int)(numericMaxSize.Value)), 0, MGTIMESHIFTLib.eTimeShiftUnits.eTSS_Seconds);
 					((MGTIMESHIFTLib.ITSESink)m_objTSESink).SetFileName(saveFileTSE.FileName, 0);
 					((MGTIMESHIFTLib.ITSESink)m_objTSESink).Start(1);
 				}
