@@ -182,7 +182,7 @@ Partial Public Class FormMain
         comboRes.Items.Add(New CResInfo(320, 240, 0, 0, 25, eMGInterlace.mgIntNONE, "320x240 QVGA"))
         comboRes.Items.Add(New CResInfo(640, 480, 0, 0, 25, eMGInterlace.mgIntNONE, "640x480 VGA"))
         comboRes.Items.Add(New CResInfo(800, 600, 0, 0, 25, eMGInterlace.mgIntNONE, "800x600 SVGA"))
-        comboRes.Items.Add(New CResInfo(1024, 768, 0, 0, 25, eMGInterlace.mgIntNONE, "800x600 XGA"))
+        comboRes.Items.Add(New CResInfo(1024, 768, 0, 0, 25, eMGInterlace.mgIntNONE, "1024x768 XGA"))
 
         'SD PAL
         comboRes.Items.Add(New CResInfo(720, 576, 4, 3, 25, eMGInterlace.mgIntEVEN, "720x576 PAL 4:3"))
@@ -195,8 +195,8 @@ Partial Public Class FormMain
         comboRes.Items.Add(New CResInfo(720, 486, 16, 9, 29.97, eMGInterlace.mgIntODD, "720x486 NTSC (Analog) 16:9"))
 
         'HDV
-        comboRes.Items.Add(New CResInfo(1280, 720, 16, 9, 23.976, eMGInterlace.mgIntNONE, "1280x1080 HD720 23.98p"))
-        comboRes.Items.Add(New CResInfo(1280, 720, 16, 9, 24, eMGInterlace.mgIntNONE, "1280x1080 HD720 24p"))
+        comboRes.Items.Add(New CResInfo(1280, 720, 16, 9, 23.976, eMGInterlace.mgIntNONE, "1280x720 HD720 23.98p"))
+        comboRes.Items.Add(New CResInfo(1280, 720, 16, 9, 24, eMGInterlace.mgIntNONE, "1280x720 HD720 24p"))
         comboRes.Items.Add(New CResInfo(1280, 720, 16, 9, 25, eMGInterlace.mgIntNONE, "1280x720 HD720 25p"))
         comboRes.Items.Add(New CResInfo(1280, 720, 16, 9, 29.97, eMGInterlace.mgIntNONE, "1280x720 HD720 29.97p"))
         comboRes.Items.Add(New CResInfo(1280, 720, 16, 9, 30, eMGInterlace.mgIntNONE, "1280x720 HD720 30p"))

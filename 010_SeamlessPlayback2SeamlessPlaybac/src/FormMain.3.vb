@@ -658,7 +658,9 @@ Partial Public Class FormMain
 
         ' Return in the Catch means the position timer starts only after a successful Start.
         timerPos.Enabled = True
-        UpdateCurrentFile(0)
+        Dim nPlayedFile As Integer = 0
+        m_objPlayout.GetPlayedFile(nPlayedFile)
+        UpdateCurrentFile(nPlayedFile)
     End Sub
 
     Private Sub btPause_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btPause.Click

@@ -584,7 +584,7 @@ Partial Public Class FormMain
 
     Private Sub UpdateDemoMode()
         'Demo Mode
-        Dim nDemoMode As Integer = CInt(Fix(Registry.GetValue("HKEY_CURRENT_USER\Software\MediaLooks\MLCharGen", "DemoMode", 0)))
+        Dim nDemoMode As Integer = CInt(Fix(If(Registry.GetValue("HKEY_CURRENT_USER\Software\MediaLooks\MLCharGen", "DemoMode", 0), 0)))
         checkBoxCGDemo.Checked = IIf(Fix(nDemoMode) > 0, True, False)
 
         'Demo Path
