@@ -854,7 +854,7 @@ Partial Class FormMain
         '
         ' buttonDown
         '
-        Me.buttonDown.Image = global::SeamlessPlayback2.Properties.Resources.icon_dow
+        Me.buttonDown.Image = Global.SeamlessPlayback2.SeamlessPlayback2.My.Resources.Resources.icon_dow
         Me.buttonDown.Location = New System.Drawing.Point(248, 0)
         Me.buttonDown.Name = "buttonDown"
         Me.buttonDown.Size = New System.Drawing.Size(25, 23)
@@ -863,7 +863,7 @@ Partial Class FormMain
         '
         ' buttonUp
         '
-        Me.buttonUp.Image = global::SeamlessPlayback2.Properties.Resources.icon_up
+        Me.buttonUp.Image = Global.SeamlessPlayback2.SeamlessPlayback2.My.Resources.Resources.icon_up
         Me.buttonUp.Location = New System.Drawing.Point(219, 0)
         Me.buttonUp.Name = "buttonUp"
         Me.buttonUp.Size = New System.Drawing.Size(25, 23)
