@@ -86,14 +86,14 @@ Partial Public Class Form1
         If (comboFormatVid.Focused) AndAlso (comboFormatVid.SelectedIndex >= 0) Then
             If comboFormatVid.SelectedItem = "<Custom Format>" Then
                 Try
-                    m_objMGLiveSource.SetDevice(comboVidDevice.SelectedItem.ToString(), eMGDeviceType.DEVICE_CAPTURING)
+                    m_objMGLiveSource.SetDevice(comboVidDevice.SelectedItem.ToString(), eMGDeviceType.mgVideoCaptureDevice)
                     Dim iIndex As Integer = 0
                     Dim aProps As New MG_AUD_PROPS
                     ' The current format fills the dialog's video properties as starting values.
                     ' The audio properties are passed back unchanged.
-                    m_objMGLiveSource.GetCurFormatProps(iIndex, m_formFormat.m_vidProps, aProps, eMGDeviceType.DEVICE_CAPTURING)
+                    m_objMGLiveSource.GetCurFormatProps(iIndex, m_formFormat.m_vidProps, aProps, eMGDeviceType.mgVideoCaptureDevice)
                     If m_formFormat.ShowDialog(Me) = DialogResult.OK Then
-                        m_objMGLiveSource.SetCustomFormat(m_formFormat.m_vidProps, aProps, eMGDeviceType.DEVICE_CAPTURING)
+                        m_objMGLiveSource.SetCustomFormat(m_formFormat.m_vidProps, aProps, eMGDeviceType.mgVideoCaptureDevice)
                     End If
                 Catch e1 As Exception
                     MessageBox.Show("Error set custom format:" & vbLf & e1.ToString, "MGLiveSource Broadcasting Demo")
@@ -403,7 +403,7 @@ Partial Public Class Form1
 				m_objAVICapture.Close()
 				m_objAVICapture.Init(m_objMGLiveSource, "AVI Capture")
 				m_objAVICapture.SetVideoCodec(comboVidCodecCap.Text)
-				m_objAVICapture.SetAudioCodec(comboAudCodecCap.Text)
+				m_objAVICapture.SetAudioCodec(IIf(comboAudCodecCap.Text = "<Uncompressed>", "", comboAudCodecCap.Text))
 				' The audio format is passed by its position in the list, not by its text.
 				m_objAVICapture.SetAudioFormat(comboAudFormatCap.SelectedIndex)
 				m_objAVICapture.SetFileName(fileName, 0)
@@ -691,7 +691,7 @@ Partial Public Class Form1
             End If
             m_objMLCharGen.CompositionsDisplay("logo", "", dEnterTime, 0.0, Convert.ToDouble(numericEnterTime.Value))
         Catch objException As Exception
-            checkBoxCGTitle.Enabled = False
+            checkBoxCGLogo.Enabled = False
         End Try
     End Sub
 #End Region
