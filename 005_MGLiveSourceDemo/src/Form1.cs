@@ -2093,7 +2093,7 @@ namespace MGLiveSourceDemo
 			}
 			catch(Exception Exc)
 			{
-				MessageBox.Show("Error select '"+comboVidDevice.SelectedItem.ToString()+"' video device:\n"+Exc.ToString(), "MGLiveSource Broadcasting Demo");
+				MessageBox.Show("Error select '"+comboVidDevice.Text+"' video device:\n"+Exc.ToString(), "MGLiveSource Broadcasting Demo");
 				return;
 			}
 			try
@@ -2126,9 +2126,8 @@ namespace MGLiveSourceDemo
 			catch(Exception Exc2)
 			{
 				// The second and third audio device errors are reported but do not abort
-				// initialisation, unlike the first audio device; the message names the first audio
-				// device.
-				MessageBox.Show("Error select '"+comboAudDevice.SelectedItem.ToString()+"' second audio device:\n"+Exc2.ToString(), "MGLiveSource Broadcasting Demo");
+				// initialisation, unlike the first audio device.
+				MessageBox.Show("Error select '"+comboAudDevice2.SelectedItem.ToString()+"' second audio device:\n"+Exc2.ToString(), "MGLiveSource Broadcasting Demo");
 			}
 			try
 			{
@@ -2140,7 +2139,7 @@ namespace MGLiveSourceDemo
 			}
 			catch(Exception Exc2)
 			{
-				MessageBox.Show("Error select '"+comboAudDevice.SelectedItem.ToString()+"' third audio device:\n"+Exc2.ToString(), "MGLiveSource Broadcasting Demo");
+				MessageBox.Show("Error select '"+comboAudDevice3.SelectedItem.ToString()+"' third audio device:\n"+Exc2.ToString(), "MGLiveSource Broadcasting Demo");
 			}
 
 			// Initialize live source
@@ -2955,7 +2954,7 @@ namespace MGLiveSourceDemo
 					m_objAVICapture.Close();
 					m_objAVICapture.Init(m_objMGLiveSource, "AVI Capture");
 					m_objAVICapture.SetVideoCodec(comboVidCodecCap.Text);
-					m_objAVICapture.SetAudioCodec(comboAudCodecCap.Text);
+					m_objAVICapture.SetAudioCodec(comboAudCodecCap.Text == "<Uncompressed>" ? "" : comboAudCodecCap.Text);
 					// AVI audio format is passed as the combo index, so it must match the order
 					// from FillAVIFormatList.
 					m_objAVICapture.SetAudioFormat(comboAudFormatCap.SelectedIndex);
@@ -3094,7 +3093,7 @@ namespace MGLiveSourceDemo
 			{
 				// The form toggles between showing only up to the preview panel and extending to
 				// include the template panel; the button text arrows flip to match.
-				if(this.Width <= panelTemplate.Location.X + panelTemplate.Width)
+				if(this.Width > panelTemplate.Location.X + panelTemplate.Width)
 				{
 					this.Width = panelPreview.Location.X + panelPreview.Width+10;
 					String textButton = buttonCG.Text;
@@ -3295,7 +3294,7 @@ namespace MGLiveSourceDemo
 			}
 			catch(Exception)
 			{
-				checkBoxCGTitle.Enabled = false;
+				checkBoxCGLogo.Enabled = false;
 			}
 
 
@@ -3430,7 +3429,7 @@ namespace MGLiveSourceDemo
 				}
 				catch(Exception)
 				{
-					checkBoxCGStocks.Enabled = false;
+					checkBoxCGNews.Enabled = false;
 				}
 			}
 		}
