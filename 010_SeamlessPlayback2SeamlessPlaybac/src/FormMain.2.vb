@@ -160,9 +160,8 @@ Partial Public Class FormMain
         'return result
         String2RT = Fix(lSummary * DS_ONESEC + lFrames * DS_ONESEC / IIf(Me.m_vidProps.dblRate <> 0, Me.m_vidProps.dblRate, 25))
 
-        ' Only a leading minus sets the sign. The string must not be empty, since strValue(0) is
-        ' read here.
-        If strValue(0) = "-"c Then
+        ' Only a leading minus sets the sign. An empty string gives 0.
+        If strValue <> "" AndAlso strValue(0) = "-"c Then
             String2RT *= -1
         End If
 

@@ -582,6 +582,7 @@ Partial Class FormTrimmer
         Me.buttonResetColors.TabIndex = 110
         Me.buttonResetColors.Text = "Reset All"
         Me.buttonResetColors.UseVisualStyleBackColor = True
+        AddHandler Me.buttonResetColors.Click, AddressOf Me.buttonResetColors_Click
         '
         'trackBarYLevel
         '
