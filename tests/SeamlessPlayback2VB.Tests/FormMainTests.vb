@@ -1,0 +1,418 @@
+Imports System.Reflection
+Imports Microsoft.Win32
+Imports SeamlessPlayback2.SeamlessPlayback2
+
+' 010 Seamless Playback (VB), driven through its real FormMain as the application framework creates it.
+Public Class FormMainTests
+    Implements IDisposable
+
+    Const c_sCGKey As String = "HKEY_CURRENT_USER\Software\MediaLooks\MLCharGen"
+    Private ReadOnly m_form As FormMain
+
+    Public Sub New()
+        Ui.DefaultHardware()
+        System.Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(MLCHARGENLib.CoMLCharGenClass).TypeHandle)
+        Registry.SetValue(c_sCGKey, "DemoMode", 0)
+        Registry.SetValue(c_sCGKey, "DemoPath", MLCHARGENLib.CoMLCharGenClass.TemplatesFolder)
+        m_form = Ui.Show(New FormMain())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_form.Close()
+        m_form.Dispose()
+        Ui.DefaultHardware()
+    End Sub
+
+    Private Function Ctl(Of T As Control)(ByVal sName As String) As T
+        Return Ui.Find(Of T)(m_form, sName)
+    End Function
+
+    Private Sub Click(ByVal sName As String)
+        Ctl(Of Button)(sName).PerformClick()
+    End Sub
+
+    Private Function Obj(Of T)(ByVal sName As String) As T
+        Return Ui.Field(Of T)(m_form, sName)
+    End Function
+
+    Private ReadOnly Property Playout As MGPLAYOUTLib.CoMGPlayoutClass
+        Get
+            Return Obj(Of MGPLAYOUTLib.CoMGPlayoutClass)("m_objPlayout")
+        End Get
+    End Property
+
+    Private ReadOnly Property Rows As ListView.ListViewItemCollection
+        Get
+            Return Ctl(Of ListView)("listFiles").Items
+        End Get
+    End Property
+
+    ''' <summary>Raises a control's event as the user's action would (OnScroll, OnDoubleClick, OnDragDrop...).</summary>
+    Private Shared Sub Raise(ByVal ctrl As Control, ByVal sMethod As String, ByVal args As EventArgs)
+        ctrl.GetType().GetMethod(sMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctrl, New Object() {args})
+    End Sub
+
+    ''' <summary>Adds test media through Add File and its file dialog.</summary>
+    Private Function AddClips(ByVal ParamArray arrNames As String()) As String()
+        Dim arrPaths As New List(Of String)
+        For Each sName As String In arrNames
+            arrPaths.Add(Ui.DataFile(sName))
+            Ui.AnswerFile(arrPaths(arrPaths.Count - 1))
+            Click("btAdd")
+        Next
+        Return arrPaths.ToArray()
+    End Function
+
+    Private Sub SelectRow(ByVal nRow As Integer)
+        Rows(nRow).Selected = True
+        Ui.Pump(50)
+    End Sub
+
+    Private Function State() As MGPLAYOUTLib.eMGState
+        Dim info As MGPLAYOUTLib.MGO_INFO
+        Playout.GetInfo(info)
+        Return info.eState
+    End Function
+
+    Private Function PlayedFile() As Integer
+        Dim nFile As Integer = -1
+        Playout.GetPlayedFile(nFile)
+        Return nFile
+    End Function
+
+    <Fact>
+    Public Sub Start_ListsFormatsBackgroundsSinksOutputs_PlayoutOnPreview()
+        Dim arrRes As String() = Ui.Texts(Ctl(Of ComboBox)("comboRes").Items)
+        Assert.Equal("1024x768 XGA", arrRes(4))
+        Assert.Equal("1280x720 HD720 23.98p", arrRes(11))
+        Assert.Equal("720x576 PAL 4:3", Ctl(Of ComboBox)("comboRes").Text)
+        Dim vid As MGPLAYOUTLib.MG_VID_PROPS
+        Dim aud As MGPLAYOUTLib.MG_AUD_PROPS
+        Playout.GetOutputProps(vid, aud)
+        Assert.Equal(576, vid.nHeight)
+        Assert.Equal(2, aud.nChannels)
+        Assert.Equal("<Media File>", Ctl(Of ComboBox)("comboBoxBack").Items(0))
+        Assert.Contains("mlbridge://Playout VB", Ui.Texts(Ctl(Of ComboBox)("comboBoxMGSink").Items))
+        Assert.Equal(New String() {"DV Deck (IEEE 1394)", "DeckLink Studio [SDI]", "DeckLink Studio [HDMI]", "DeckLink Duo (2) [SDI]"}, Ui.Texts(Ctl(Of ComboBox)("comboOutput").Items))
+        Assert.True(Ctl(Of CheckBox)("checkOutput").Enabled)
+        Assert.Equal(Ctl(Of Panel)("panelPreview").Handle.ToInt32(), Playout.OutputWindow)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub AddFileSinkAndTag_ShowRows()
+        Dim arrPaths As String() = AddClips("clip1.mpg")
+        Assert.Equal("clip1.mpg", Rows(0).Text)
+        Assert.Equal("00:00:00:00", Rows(0).SubItems(1).Text)
+        Assert.Equal("00:00:02:00", Rows(0).SubItems(4).Text)
+        Assert.StartsWith("64x48@", Rows(0).SubItems(5).Text)
+        Assert.Equal(arrPaths(0), Rows(0).SubItems(6).Text)
+
+        Ctl(Of ComboBox)("comboBoxMGSink").Text = "mlbridge://Playout VB"
+        Click("buttonAddSink")
+        Assert.Equal("mlbridge://Playout VB", Rows(1).SubItems(6).Text)
+
+        SelectRow(0)
+        Ctl(Of ComboBox)("comboBoxTag").Text = "pause"
+        Click("buttonAddTag")
+        Assert.Equal("<pause>", Rows(1).Text)
+        Assert.Equal(3, Rows.Count)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub RemoveMoveClear_AndInOutPoints()
+        AddClips("clip1.mpg", "clip2.avi", "clip1.mpg")
+        SelectRow(1)
+        Click("buttonUp")
+        Assert.Equal(New String() {"clip2.avi", "clip1.mpg", "clip1.mpg"}, Ui.Texts(Rows))
+        Click("buttonDown")
+        Assert.Equal(New String() {"clip1.mpg", "clip2.avi", "clip1.mpg"}, Ui.Texts(Rows))
+        Click("buttonRemove")
+        Assert.Equal(New String() {"clip1.mpg", "clip1.mpg"}, Ui.Texts(Rows))
+
+        SelectRow(0)
+        Ctl(Of TextBox)("textBoxIn").Text = "0:0:0:12"
+        Ctl(Of TextBox)("textBoxOut").Text = "00:00:01:20"
+        Click("btSetInOut")
+        Assert.Equal("00:00:00:12", Ctl(Of TextBox)("textBoxIn").Text)
+        Assert.Equal("00:00:00:12", Rows(0).SubItems(1).Text)
+        Assert.Equal("00:00:01:20", Rows(0).SubItems(2).Text)
+
+        Click("btResetAll")
+        Assert.Empty(Rows)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAndLoadPlaylist()
+        Dim arrPaths As String() = AddClips("clip1.mpg", "clip2.avi")
+        Dim sList As String = Path.Combine(Path.GetDirectoryName(arrPaths(0)), "list.mlp")
+        Ui.AnswerFile(sList)
+        Click("buttonSave")
+        Assert.Contains(arrPaths(1), File.ReadAllText(sList))
+
+        Click("btResetAll")
+        Assert.Empty(Rows)
+        Ui.AnswerFile(sList)
+        Click("buttonLoad")
+        Assert.Equal(New String() {"clip1.mpg", "clip2.avi"}, Ui.Texts(Rows))
+        Assert.True(Rows(0).Selected)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub PlayPauseStop_JumpToFile_PositionAndSeek()
+        AddClips("clip1.mpg", "clip2.avi")
+        Click("btPlay")
+        Assert.Equal(MGPLAYOUTLib.eMGState.MGStatePlaying, State())
+        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelFile").Text.StartsWith("clip1.mpg [")))
+        Assert.Equal(Color.DimGray, Rows(0).BackColor)
+        Assert.True(Ui.Until(Function() Not Ctl(Of Label)("labelPosCur").Text.StartsWith("00:00:00:00 ")))
+
+        Click("btPause")
+        Assert.Equal(MGPLAYOUTLib.eMGState.MGStatePaused, State())
+        Assert.Equal("Continue", Ctl(Of Button)("btPause").Text)
+        Click("btPause")
+        Assert.Equal("Pause", Ctl(Of Button)("btPause").Text)
+
+        SelectRow(1)
+        Raise(Ctl(Of ListView)("listFiles"), "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(1, PlayedFile())
+        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelFile").Text.StartsWith("clip2.avi [")))
+
+        Dim track As TrackBar = Ctl(Of TrackBar)("trackAll")
+        track.Value = 900
+        Raise(track, "OnScroll", EventArgs.Empty)
+        Assert.Equal(1, PlayedFile())
+        Assert.StartsWith("00:00:04:", Ctl(Of Label)("labelPosAll").Text)
+
+        Click("btStop")
+        Assert.Equal(MGPLAYOUTLib.eMGState.MGStateStopped, State())
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub LoopDoubleBufferingAndNoFileCheck_ReachThePlayout()
+        Ctl(Of CheckBox)("checkLoop").Checked = True
+        Ctl(Of CheckBox)("checkBoxDoubleBuffering").Checked = True
+        Ctl(Of CheckBox)("checkBoxNoCheck").Checked = True
+        Dim nLoop As Integer = 0
+        Playout.GetPlayingMode(MGPLAYOUTLib.eMGPlayingMode.mgPlayingModeLoop, nLoop)
+        Assert.Equal(1, nLoop)
+        Assert.Equal(MGPLAYOUTLib.eMGListMode.MGListDoubleBuffer, Playout.ListMode)
+        Assert.Equal(1, Playout.NoFileCheckMode)
+    End Sub
+
+    <Fact>
+    Public Sub OutputFormat_ResolutionKeyTypeAndChannels()
+        Ctl(Of ComboBox)("comboRes").SelectedIndex = 14
+        Ctl(Of ComboBox)("comboBoxKeyType").SelectedIndex = 1
+        Ctl(Of ComboBox)("comboBoxAud").SelectedIndex = 5
+        Dim vid As MGPLAYOUTLib.MG_VID_PROPS
+        Dim aud As MGPLAYOUTLib.MG_AUD_PROPS
+        Playout.GetOutputProps(vid, aud)
+        Assert.Equal(1280, vid.nWidth)
+        Assert.Equal(720, vid.nHeight)
+        Assert.Equal(25.0, vid.dblRate)
+        Assert.Equal(&H773C9AC0, CInt(vid.fccType))
+        Assert.Equal(6, aud.nChannels)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Background_NamedAndFromFile()
+        Dim combo As ComboBox = Ctl(Of ComboBox)("comboBoxBack")
+        combo.SelectedIndex = 7
+        Dim sBack As String = Nothing
+        Playout.GetBackground(sBack)
+        Assert.Equal("Black", sBack)
+        Dim sClip As String = Ui.DataFile("clip2.avi")
+        Ui.AnswerFile(sClip)
+        combo.SelectedIndex = 0
+        Playout.GetBackground(sBack)
+        Assert.Equal(sClip, sBack)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub OutputToDeckLinkWithKeying_ThenDV()
+        Dim combo As ComboBox = Ctl(Of ComboBox)("comboOutput")
+        combo.SelectedIndex = 2
+        Ctl(Of ComboBox)("comboBoxKeyType").SelectedIndex = 2
+        combo.SelectedIndex = combo.FindStringExact("DeckLink Studio [HDMI]")
+        Ctl(Of CheckBox)("checkOutput").Checked = True
+        Dim sink As MGDECKLINKLib.CoDeckLinkSinkClass = Obj(Of MGDECKLINKLib.CoDeckLinkSinkClass)("m_objDLCapture")
+        Assert.True(sink.IsStarted)
+        Assert.Equal("DeckLink Studio", sink.Device)
+        Assert.Equal(1, sink.Line)
+        Assert.Equal(1, sink.AlphaBlendModeOn)
+        Assert.Equal(255, sink.AlphaLevel)
+
+        combo.SelectedIndex = 0
+        Dim dv As DVCAPTURELib.CoDVTapeCaptureClass = Obj(Of DVCAPTURELib.CoDVTapeCaptureClass)("m_objDVCapture")
+        Assert.True(dv.IsStarted)
+        Assert.Equal("DV Deck (IEEE 1394)", dv.Device)
+        Assert.Same(Playout, dv.Source)
+        Assert.False(Ctl(Of ComboBox)("comboKeyInputDL").Enabled)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub HttpAndRtmpStreaming_OnAndOff()
+        Ctl(Of NumericUpDown)("numericPort").Value = 8081
+        Dim http As CheckBox = Ctl(Of CheckBox)("checkBoxHTTP")
+        http.PerformClick()
+        Dim asf As MLCAPTUREASFLib.CoMLCaptureASFClass = Obj(Of MLCAPTUREASFLib.CoMLCaptureASFClass)("m_objASFCapture")
+        Assert.True(asf.IsStarted)
+        Assert.Equal(8081, asf.Publish.nHTTPPort)
+        http.PerformClick()
+        Assert.False(asf.IsStarted)
+
+        Ctl(Of TextBox)("textBoxRTMPLink").Text = "rtmp://localhost/live/test"
+        Dim rtmp As CheckBox = Ctl(Of CheckBox)("checkBoxRTMP")
+        rtmp.PerformClick()
+        Dim fme As RTMPCAPTURELib.CoRTMPCaptureClass = Obj(Of RTMPCAPTURELib.CoRTMPCaptureClass)("m_objFMECapture")
+        Assert.True(fme.IsStarted)
+        Assert.Equal("rtmp://localhost/live/test", fme.FileName)
+        rtmp.PerformClick()
+        Assert.False(fme.IsStarted)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub ConvertPlaylistToFile_WritesFileAndEndsAtListEnd()
+        Dim arrPaths As String() = AddClips("clip1.mpg")
+        Dim sOut As String = Path.Combine(Path.GetDirectoryName(arrPaths(0)), "out.wmv")
+        Ui.AnswerFile(sOut)
+        Click("buttonConvert")
+        Assert.Equal("Stop Conversion", Ctl(Of Button)("buttonConvert").Text)
+        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelFileConvert").Text.StartsWith("CONVERSION: ")))
+        Assert.True(Ui.Until(Function() Ctl(Of Button)("buttonConvert").Text <> "Stop Conversion", 8000))
+        Assert.True(File.Exists(sOut))
+        Assert.True(Ctl(Of Button)("btPlay").Enabled)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub PreviewTypeAudioGainAndMeters()
+        Ctl(Of ComboBox)("comboBoxPreviewType").SelectedIndex = 1
+        Dim preview As MGCORELib.CoMGPreviewClass = Obj(Of MGCORELib.CoMGPreviewClass)("m_objPreview")
+        Assert.True(preview.IsStarted)
+        Assert.Same(Playout, preview.Source)
+        Ctl(Of CheckBox)("checkPreview").Checked = False
+        Dim nVideo As Integer = 1
+        preview.IsVideoEnabled(0, nVideo)
+        Assert.Equal(0, nVideo)
+
+        Dim track As TrackBar = Ctl(Of TrackBar)("trackBarAudio")
+        track.Value = track.Maximum \ 4
+        Raise(track, "OnScroll", EventArgs.Empty)
+        Assert.Equal("25%", Ctl(Of Label)("labelAudioVolume").Text)
+        Dim dblVolume As Double = 0
+        preview.GetAudioVolume(0, 1, dblVolume)
+        Assert.Equal(0.25, dblVolume)
+
+        Dim gain As TrackBar = Ctl(Of TrackBar)("trackBarLeft")
+        gain.Value = 6
+        Raise(gain, "OnScroll", EventArgs.Empty)
+        Dim dblGain As Double = 0
+        Playout.GetAudioGain(0, dblGain)
+        Assert.Equal(6.0, dblGain)
+        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelVidQ").Text.Contains("Rate: ")))
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub CharacterGenerator_LoadTemplateAndShowCompositions()
+        Dim arrFiles As String() = Ui.Texts(Ctl(Of ComboBox)("comboBoxCGDemoFile").Items)
+        Assert.Equal(New String() {"Broadcast.ml-cgc", "<Browse>"}, arrFiles)
+        Click("buttonCGLoad")
+        Dim cg As MLCHARGENLib.CoMLCharGenClass = Obj(Of MLCHARGENLib.CoMLCharGenClass)("m_objMLCharGen")
+        Assert.True(Ctl(Of CheckBox)("checkBoxCGLogo").Enabled)
+        Ctl(Of CheckBox)("checkBoxCGLogo").PerformClick()
+        Assert.True(cg.IsShown("logo"))
+        Ctl(Of TextBox)("textBoxTitle").Text = "Evening news"
+        Ctl(Of CheckBox)("checkBoxCGTitle").PerformClick()
+        Assert.Equal("Evening news", cg.ItemProp("title", "title::text"))
+        Click("buttonCGShowBanner")
+        Assert.True(cg.IsShown("banner"))
+        Ctl(Of CheckBox)("checkBoxCGLogo").PerformClick()
+        Assert.False(cg.IsShown("logo"))
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub StressTests_StartShowProgressAndStop()
+        AddClips("clip1.mpg", "clip2.avi")
+        Click("buttonTest")
+        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelTest").Text.StartsWith("TEST 1 - ")))
+        Assert.Equal("Stop Test 1", Ctl(Of Button)("buttonTest").Text)
+        Click("buttonTest")
+        Assert.True(Ui.Until(Function() Ctl(Of Button)("buttonTest").Text = "Stress Test 1"))
+
+        Click("buttonTest2")
+        Assert.True(Ui.Until(Function() Ctl(Of Button)("buttonTest2").Text = "Stop Test 2"))
+        Assert.True(Ctl(Of Label)("labelTest2").Visible)
+        Click("buttonTest2")
+        Assert.True(Ui.Until(Function() Ctl(Of Button)("buttonTest2").Text = "Stress Test 2"))
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub CaptureFrame_NoFrame_NoDialogNoMessage()
+        AddClips("clip1.mpg")
+        Click("btPlay")
+        Click("buttonCaptureFrame")
+        Assert.Equal(1, Playout.CaptureCount)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub TrimmerBAPreviewAndCGForms_OpenFromFormMain()
+        AddClips("clip1.mpg")
+        SelectRow(0)
+        Dim timer As New Timer()
+        timer.Interval = 100
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If TypeOf f Is FormTrimmer AndAlso f.Visible Then f.DialogResult = DialogResult.OK
+                                   Next
+                               End Sub
+        timer.Start()
+        Obj(Of ToolStripMenuItem)("trimmerColorsDialogToolStripMenuItem").PerformClick()
+        timer.Stop()
+        Assert.Equal(1, Playout.PropsChangesApplied)
+
+        Click("button1")
+        Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is FormBA AndAlso f.Visible)
+        Click("buttonSecondPreview")
+        Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is SeamlessPlayback2.FormPreview)
+        Click("buttonCGConfig")
+        Dim formCG As FormCG = Obj(Of FormCG)("m_formCG")
+        Assert.True(formCG.Visible)
+        Assert.Same(Obj(Of MLCHARGENLib.CoMLCharGenClass)("m_objMLCharGen"), formCG.m_pMLCharGen)
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub MissingFile_DroppedOnForm_IsRefusedWithMessage()
+        Dim data As New DataObject(DataFormats.FileDrop, New String() {"/nonexistent/missing.mpg"})
+        Raise(m_form, "OnDragDrop", New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Assert.True(Ui.Until(Function() Ui.Messages.Count > 0))
+        Assert.StartsWith("It seems we cannot find a way to play back '/nonexistent/missing.mpg'.", Ui.LastMessage)
+        Assert.Empty(Rows)
+    End Sub
+
+    <Fact>
+    Public Sub EmptyInBox_SetInOut_ReadsAsZero()
+        AddClips("clip2.avi")
+        SelectRow(0)
+        Ctl(Of TextBox)("textBoxIn").Text = ""
+        Ctl(Of TextBox)("textBoxOut").Text = "00:00:01:00"
+        Click("btSetInOut")
+        Assert.Equal("00:00:00:00", Ctl(Of TextBox)("textBoxIn").Text)
+        Assert.Equal("00:00:01:00", Rows(0).SubItems(2).Text)
+        Assert.Empty(Ui.Messages)
+    End Sub
+End Class
