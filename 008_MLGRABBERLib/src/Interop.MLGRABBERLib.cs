@@ -52,30 +52,11 @@ namespace MLGRABBERLib
 
     [ClassInterface(ClassInterfaceType.None)]
     [Guid("498275FC-4B15-4D07-9BF5-B9B464CEA339")]
-    [ComImport]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ComSourceInterfaces("MLGRABBERLib.IMLGrabberEvents\0\0")]
-    public class CoMLGrabberClass : IMLGrabber, CoMLGrabber, IMLGrabberEvents_Event
+    public partial class CoMLGrabberClass : IMLGrabber, CoMLGrabber, IMLGrabberEvents_Event
     {
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public extern virtual void SetCallback([In] [MarshalAs(UnmanagedType.IUnknown)] object _pCallback);
-
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public extern virtual void ResetCallback();
-
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public extern virtual void GetVideoProps([Out] out tagPicProps _pPicProps);
-
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public extern virtual void CaptureVideoFrame([Out] out int _phBitmap, [In] int _nFields);
-
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public extern virtual void GetAudioProps([Out] out int _pnChannels, [Out] out int _pnSampleRate, [Out] out int _pnBits);
-
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public extern virtual void GetLastFrameTime([Out] out long _prtTime, [Out] out int _pnMediaTime);
-
-        public virtual extern event IMLGrabberEvents_OnSampleDataEventHandler OnSampleData;
+        public virtual event IMLGrabberEvents_OnSampleDataEventHandler OnSampleData;
     }
 
     [ClassInterface(ClassInterfaceType.None)]

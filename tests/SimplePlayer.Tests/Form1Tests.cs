@@ -41,8 +41,8 @@ namespace SimplePlayer.Tests
             Playout.GetOutputProps(out vid, out aud);
             Assert.Equal(720, vid.nWidth);
             Assert.Equal(48000, aud.nSamplesPerSec);
-            string sBack;
-            Playout.GetBackground(out sBack);
+            string sBack = null;
+            Playout.GetBackground(ref sBack);
             Assert.Equal("bars", sBack);
             MGCORELib.CoMGPreviewClass preview = Ui.Field<MGCORELib.CoMGPreviewClass>(m_form, "m_objPreview");
             Assert.True(preview.IsStarted);
