@@ -82,11 +82,13 @@ namespace MGPLAYOUTLib
     {
         kMGListSingleBuffering = 0,
         kMGListDoubleBuffering = 1,
+        eML_MODE_REPEAT_ALL = 2,
     }
 
     public enum eMGPlayingMode
     {
         MG_PM_AVAILABLE_SOURCES = 0,
+        eMP_MODE_NORMAL = 0,
     }
 
     public enum eMGCaptureFields
