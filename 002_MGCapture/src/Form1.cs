@@ -1244,7 +1244,7 @@ namespace MGCapture
                 m_objMGCapture.GetBufferingInfo(out BufMux, out BufSrc);
                 labelOutBuffers.Text = "V: " + BufSrc.nVideoBuffered + "/" + BufSrc.nVideoBuffers + "/"
                     + BufSrc.nVideoBuffersUsed + "\r\n"
-                    + "A: " + BufSrc.nVideoBuffered + "/" + BufSrc.nVideoBuffers + "/"
+                    + "A: " + BufSrc.nAudioBuffered + "/" + BufSrc.nAudioBuffers + "/"
                     + BufSrc.nAudioBuffersUsed + "\r\n";
             }
             catch (Exception)

@@ -17,6 +17,7 @@ namespace StubSupport
         public int ProcessId;
         public bool Running;
         public string FilePath;
+        public object Object; // the live object itself when it was published in this process, else null
     }
 
     internal static class StubObjects
@@ -48,6 +49,7 @@ namespace StubSupport
                 }
             }
             File.WriteAllLines(sFile, new string[] { sName, sMediaType, sCategory, bRunning ? "1" : "0" });
+            AppDomain.CurrentDomain.SetData(sFile, obj);
         }
 
         public static void Remove(object obj)
@@ -60,6 +62,7 @@ namespace StubSupport
                 m_mapFiles.Remove(obj);
             }
             File.Delete(sFile);
+            AppDomain.CurrentDomain.SetData(sFile, null);
         }
 
         /// <summary>The objects of live processes, oldest first.</summary>
@@ -86,6 +89,7 @@ namespace StubSupport
                     entry.Running = arrLines[3] == "1";
                     entry.ProcessId = nPid;
                     entry.FilePath = fi.FullName;
+                    entry.Object = AppDomain.CurrentDomain.GetData(fi.FullName);
                     arrList.Add(entry);
                 }
                 catch (Exception)
