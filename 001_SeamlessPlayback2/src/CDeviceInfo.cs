@@ -1,6 +1,6 @@
 namespace SeamlessPlayback2
 {
-    class CDeviceInfo
+    public class CDeviceInfo
     {
         public int m_nType;
         public string m_sDevice;

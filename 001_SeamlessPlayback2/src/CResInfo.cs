@@ -1,6 +1,6 @@
 namespace SeamlessPlayback2
 {
-    internal class CResInfo
+    public class CResInfo
     {
         public int m_nWidth;
         public int m_nHeight;

@@ -84,7 +84,7 @@ namespace SeamlessPlayback2
 				}
 				catch( Exception )
 				{
-					checkBoxCGStocks.Enabled = false;
+					checkBoxCGNews.Enabled = false;
 				}
 			}
 		}

@@ -370,15 +370,15 @@ namespace SeamlessPlayback2
             comboRes.Items.Add(new CResInfo(320, 240, 0, 0, 25, eMGInterlace.kMGProgressive, "320x240 QVGA"));
             comboRes.Items.Add(new CResInfo(640, 480, 0, 0, 25, eMGInterlace.kMGProgressive, "640x480 VGA"));
             comboRes.Items.Add(new CResInfo(800, 600, 0, 0, 25, eMGInterlace.kMGProgressive, "800x600 SVGA"));
-			comboRes.Items.Add(new CResInfo(1024, 768, 0, 0, 25.0, eMGInterlace.kMGProgressive, "800x600 XGA"));
+			comboRes.Items.Add(new CResInfo(1024, 768, 0, 0, 25.0, eMGInterlace.kMGProgressive, "1024x768 XGA"));
 			comboRes.Items.Add(new CResInfo(720, 576, 4, 3, 25, eMGInterlace.kMGUpperFieldFirst,"720x576 PAL 4:3"));
 			comboRes.Items.Add(new CResInfo(720, 576, 16, 9, 25, eMGInterlace.kMGUpperFieldFirst,"720x576 PAL 16:9"));
 			comboRes.Items.Add(new CResInfo(720, 480, 4, 3, 29.97, eMGInterlace.kMGLowerFieldFirst,"720x480 NTSC (Digital) 4:3"));
 			comboRes.Items.Add(new CResInfo(720, 480, 16, 9, 29.97, eMGInterlace.kMGLowerFieldFirst,"720x480 NTSC (Digital) 16:9"));
 			comboRes.Items.Add(new CResInfo(720, 486, 4, 3, 29.97, eMGInterlace.kMGLowerFieldFirst,"720x486 NTSC (Analog) 4:3"));
 			comboRes.Items.Add(new CResInfo(720, 486, 16, 9, 29.97, eMGInterlace.kMGLowerFieldFirst, "720x486 NTSC (Analog) 16:9"));
-            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 23.976, eMGInterlace.kMGProgressive, "1280x1080 HD720 23.98p"));
-            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 24, eMGInterlace.kMGProgressive, "1280x1080 HD720 24p"));
+            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 23.976, eMGInterlace.kMGProgressive, "1280x720 HD720 23.98p"));
+            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 24, eMGInterlace.kMGProgressive, "1280x720 HD720 24p"));
             comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 25, eMGInterlace.kMGProgressive, "1280x720 HD720 25p"));
             comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 29.97, eMGInterlace.kMGProgressive, "1280x720 HD720 29.97p"));
             comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 30, eMGInterlace.kMGProgressive, "1280x720 HD720 30p"));
@@ -396,8 +396,8 @@ namespace SeamlessPlayback2
             comboRes.Items.Add(new CResInfo(1920, 1080, 0, 0, 59.94, eMGInterlace.kMGProgressive, "1920x1080 HD1080 59.94p"));
             comboRes.Items.Add(new CResInfo(1920, 1080, 0, 0, 60, eMGInterlace.kMGProgressive, "1920x1080 HD1080 60p"));
 
-            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 23.976, eMGInterlace.kMGStereoLeftRight, "3D 1280x1080 HD720 23.98p"));
-            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 24, eMGInterlace.kMGStereoLeftRight, "3D 1280x1080 HD720 24p"));
+            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 23.976, eMGInterlace.kMGStereoLeftRight, "3D 1280x720 HD720 23.98p"));
+            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 24, eMGInterlace.kMGStereoLeftRight, "3D 1280x720 HD720 24p"));
             comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 25, eMGInterlace.kMGStereoLeftRight, "3D 1280x720 HD720 25p"));
             comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 29.97, eMGInterlace.kMGStereoLeftRight, "3D 1280x720 HD720 29.97p"));
             comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 30, eMGInterlace.kMGStereoLeftRight, "3D 1280x720 HD720 30p"));
@@ -412,8 +412,8 @@ namespace SeamlessPlayback2
             comboRes.Items.Add(new CResInfo(1920, 1080, 16, 9, 30, eMGInterlace.kMGStereoLeftRightI, "3D 1920x1080 HD1080 60i"));
             comboRes.Items.Add(new CResInfo(1920, 1080, 0, 0, 25, eMGInterlace.kMGStereoLeftRight, "3D 1920x1080 HD1080 25p"));
 
-            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 23.976, eMGInterlace.kMGStereoTopBottom, "3D (Top) 1280x1080 HD720 23.98p"));        
-            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 24, eMGInterlace.kMGStereoTopBottom, "3D (Top) 1280x1080 HD720 24p"));
+            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 23.976, eMGInterlace.kMGStereoTopBottom, "3D (Top) 1280x720 HD720 23.98p"));        
+            comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 24, eMGInterlace.kMGStereoTopBottom, "3D (Top) 1280x720 HD720 24p"));
             comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 25, eMGInterlace.kMGStereoTopBottom, "3D (Top) 1280x720 HD720 25p"));
             comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 29.97, eMGInterlace.kMGStereoTopBottom, "3D (Top) 1280x720 HD720 29.97p"));
             comboRes.Items.Add(new CResInfo(1280, 720, 16, 9, 30, eMGInterlace.kMGStereoTopBottom, "3D (Top) 1280x720 HD720 30p"));

@@ -10,10 +10,14 @@ namespace MGDECKLINKLib
     public enum eMGDeviceType
     {
         eMGDeviceType_Output = 0,
+        MGDEV_DECKLINK = 0,
+        MG_SM_DECKLINK = 0,
+        eMGD_OUTPUT = 0,
+        eMGDT_DeckLink = 0,
         eMGDeviceType_Input = 1,
     }
 
-    public class CoDeckLinkSinkClass
+    public partial class CoDeckLinkSinkClass
     {
         StubDevice m_device;
         int m_nLine = -1;
