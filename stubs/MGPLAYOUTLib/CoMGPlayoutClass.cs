@@ -74,6 +74,7 @@ namespace MGPLAYOUTLib
             {
                 m_sName = _sName;
                 m_bInit = true;
+                StubObjects.Publish(this, _sName ?? "", "video+audio", "MGPlayout", true);
                 if (m_timer == null)
                     m_timer = new Timer(delegate { Tick(); }, null, 40, 40);
             }
@@ -88,6 +89,7 @@ namespace MGPLAYOUTLib
                 m_arrList.Clear();
                 m_played = null;
                 m_bInit = false;
+                StubObjects.Remove(this);
                 if (m_timer != null)
                     m_timer.Dispose();
                 m_timer = null;
@@ -319,7 +321,8 @@ namespace MGPLAYOUTLib
                     _pAudProps = m_audProps;
                     return;
                 }
-                _pVidProps = _pVidPropsCur = Target.m_vidProps;
+                _pVidProps = Target.m_vidProps;
+                _pVidPropsCur = Target.VidPropsCur;
                 _pAudProps = Target.m_audProps;
             }
         }
@@ -344,7 +347,7 @@ namespace MGPLAYOUTLib
         public void SetFileProps(int _nIndex, string _sName, string _sValue)
         {
             lock (m_csLock)
-                Entry(_nIndex).m_mapProps[_sName] = _sValue ?? "";
+                SetEntryProps(Entry(_nIndex), _sName, _sValue ?? "");
         }
 
         /// <summary>The list as text: one line per entry, path|in|out (the stand-in's own format).</summary>
