@@ -465,7 +465,7 @@ namespace SeamlessPlayback2
         {
             MG_DATETIME mgTime = new MG_DATETIME();
             DateTime dTime = new DateTime();
-            DateTime.TryParse(dateTime, out dTime);
+            DateTime.TryParseExact(dateTime, "d.M.yyyy H:m:s", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, out dTime);
             mgTime.nYear = dTime.Year;
             mgTime.nMonth = dTime.Month;
             mgTime.nDay = dTime.Day;
