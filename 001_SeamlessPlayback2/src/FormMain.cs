@@ -294,7 +294,7 @@ namespace SeamlessPlayback2
             int state = 0; //0=frame, 1=Sec, 2=Min 3=Hour
             int i;
 
-            // An empty string skips the loop and then throws when it reads strValue[0]. Characters
+            // An empty string skips the loop and reads as 0. Characters
             // that are neither digits nor delimiters are ignored, but they do not reset the digit
             // weight.
             for (i = strValue.Length - 1; i >= 0; i--)
@@ -351,7 +351,7 @@ namespace SeamlessPlayback2
             long lValue = (long)(second * FormMain.DS_ONESEC + frame * FormMain.DS_ONESEC / (m_vidProps.dblRate != 0 ? m_vidProps.dblRate : 25));
 
             // The sign is read only from the first character. A '-' anywhere else is ignored.
-            if (strValue[0] == '-')
+            if (strValue.Length > 0 && strValue[0] == '-')
             {
                 lValue *= -1;
             }

@@ -1,6 +1,6 @@
 // Stand-in for the SDK's MGPLAYOUTLib library: the playout object as a plain managed class (no COM here).
 // It keeps its playlist (files, tags "<...>", mlbridge:// sinks), in/out points, output format and
-// transport state. While running, a timer advances the position through the list and raises the events
+// transport state; Init makes it findable by other programs (mlbridge://name) until Close. While running, a timer advances the position through the list and raises the events
 // (16 = file opened, 32769 = position, 1 = complete) through the creator's SynchronizationContext.
 // Durations, frame sizes and audio formats of files are read with TagLibSharp; a missing or unreadable
 // file is refused. Positions are in 100-ns units, in/out points in seconds.
@@ -29,7 +29,7 @@ namespace MGPLAYOUTLib
 
         /// <summary>The part of the file that is played, in seconds of the file.</summary>
         public double Start { get { return m_dblIn; } }
-        public double End { get { return m_dblOut > m_dblIn ? Math.Min(m_dblOut, Math.Max(m_dblDuration, m_dblOut)) : m_dblDuration; } }
+        public double End { get { return m_dblOut > m_dblIn ? (m_dblDuration > 0 ? Math.Min(m_dblOut, m_dblDuration) : m_dblOut) : m_dblDuration; } }
         public double Length { get { return Math.Max(0, End - Start); } }
     }
 
