@@ -42,6 +42,13 @@ namespace MGPLAYOUTLib
         eMGInterlace3of5Even = 20,
         eMGInterlace3of5EvenFrame = 21,
         eMGInterlace3of5OddFrame = 22,
+        mgIntNONE = 0,
+        eMGInterlaceProgressive = 0,
+        mgIntODD = 1,
+        eMGInterlaceTFF = 1,
+        mgIntEVEN = 2,
+        eMGInterlaceBFF = 2,
+        eMGInterlaceIgnore = 32,
     }
 
     public enum eMGKeepAspect
@@ -56,6 +63,10 @@ namespace MGPLAYOUTLib
         eMGKeepAspectBL = 17,
         eMGKeepAspectCenter = 18,
         eMGKeepAspectTL = 19,
+        eMGKeepAspectOff = 0,
+        eMGKeepAspectOnLetterbox = 1,
+        eMGKeepAspectOnPanScan = 2,
+        eMGKeepAspectOnZoom = 4,
     }
 
     public enum eMGState
@@ -70,6 +81,10 @@ namespace MGPLAYOUTLib
         eMGState_Running = 3,
         MGST_PLAYING = 3,
         eMS_STATE_RUNNING = 3,
+        eMGStateIdle = 1,
+        MGStatePaused = 2,
+        eMGState_Paused = 2,
+        eMGState_Playing = 3,
     }
 
     /// <summary>What an event's extra parameter names: a playlist index, or the list itself.</summary>
@@ -82,6 +97,8 @@ namespace MGPLAYOUTLib
     {
         kMGListSingleBuffering = 0,
         kMGListDoubleBuffering = 1,
+        MGListRealtime = 0,
+        MGListDoubleBuffer = 1,
         eML_MODE_REPEAT_ALL = 2,
     }
 
@@ -89,6 +106,8 @@ namespace MGPLAYOUTLib
     {
         MG_PM_AVAILABLE_SOURCES = 0,
         eMP_MODE_NORMAL = 0,
+        mgPlayingModeLoop = 1,
+        MGP_PM_LOOPALL = 1,
     }
 
     public enum eMGCaptureFields
