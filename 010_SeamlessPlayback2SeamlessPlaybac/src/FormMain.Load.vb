@@ -22,6 +22,7 @@ Partial Public Class FormMain
             m_objPlayout.Init(New Object(), "Playout VB")
             m_objPlayout.SetOutputWindow(0, panelPreview.Handle.ToInt32(), panelPreview.Handle.ToInt32())
             m_objPlayout.SetBackground("bars")
+            m_objPlayout.Start(0)
         Catch ex As Exception
             MessageBox.Show(Me, "Error initialize MediaLooks MG Playout module:" + ChrW(10) + ex.ToString(), "MediaLooks MG Playout Demo")
             Return
@@ -56,14 +57,14 @@ Partial Public Class FormMain
         Catch ex As Exception
         End Try
 
-        comboBoxKeyType.Items.Add("No Keying")
-        comboBoxKeyType.Items.Add("Internal Keying")
-        comboBoxKeyType.Items.Add("External Keying")
+        comboBoxKeyType.Items.Add("No Key")
+        comboBoxKeyType.Items.Add("Internal")
+        comboBoxKeyType.Items.Add("External")
         comboBoxKeyType.SelectedIndex = 0
 
         comboBoxPreviewType.Items.Add("Internal")
         comboBoxPreviewType.Items.Add("MG Preview")
-        comboBoxPreviewType.Items.Add("MG Preview (master)")
+        comboBoxPreviewType.Items.Add("MG Preview (Master)")
         comboBoxPreviewType.SelectedIndex = 0
 
         For Each eInput As eMGDeckLinkVidInput In System.Enum.GetValues(GetType(eMGDeckLinkVidInput))

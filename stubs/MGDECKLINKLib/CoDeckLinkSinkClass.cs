@@ -14,6 +14,7 @@ namespace MGDECKLINKLib
         MG_SM_DECKLINK = 0,
         eMGD_OUTPUT = 0,
         eMGDT_DeckLink = 0,
+        eMGDeviceType_Sink = 0,
         eMGDeviceType_Input = 1,
     }
 
