@@ -420,7 +420,7 @@ Public Class Form1
                 m_objMGLiveSource.SetDevice(comboAudDevice2.SelectedItem.ToString, MGLIVESOURCELib.eMGDeviceType.eMGDeviceType_DSound2)
             End If
         Catch ex As Exception
-            MessageBox.Show("Error select '" & comboAudDevice.SelectedItem.ToString & "' second audio device:" _
+            MessageBox.Show("Error select '" & comboAudDevice2.SelectedItem.ToString & "' second audio device:" _
                 & ControlChars.Lf & ex.ToString, _
                 "MGLiveSource Broadcasting Demo")
         End Try
@@ -431,7 +431,7 @@ Public Class Form1
                 m_objMGLiveSource.SetDevice(comboAudDevice3.SelectedItem.ToString, MGLIVESOURCELib.eMGDeviceType.eMGDeviceType_DSound3)
             End If
         Catch ex As Exception
-            MessageBox.Show("Error select '" & comboAudDevice.SelectedItem.ToString & "' third audio device:" _
+            MessageBox.Show("Error select '" & comboAudDevice3.SelectedItem.ToString & "' third audio device:" _
                 & ControlChars.Lf & ex.ToString, _
                 "MGLiveSource Broadcasting Demo")
         End Try
