@@ -23,8 +23,7 @@ namespace MGCapture.Tests
             // An object of another running program (process 1) that is not running.
             File.WriteAllLines(Path.Combine(m_sDir, "objects", "1-remote.obj"), new[] { "Remote", "video", "MGPlayout", "0" });
             m_form = Ui.Show(new MGCapture.Form1());
-            foreach (string sDialog in new[] { "saveFileCapture", "saveFileConfig", "openFileConfig" })
-                Ui.PrepareFileDialog(Ui.Field<FileDialog>(m_form, sDialog));
+            Ui.AnswerFileDialogs();
         }
 
         public void Dispose()
