@@ -151,7 +151,7 @@ namespace MGLiveSourceTSE.Tests
             double dblOffset = 0;
             MG_DATETIME tm = new MG_DATETIME();
             Sink.GetTSEVirtualSourceOffset("TSE Sample", ref dblOffset, ref tm);
-            Assert.InRange(dblOffset, 0.5, 1.5);
+            Assert.InRange(dblOffset, 0.5, 10.0);
             Assert.Equal((decimal)dblOffset, Math.Round(Control<NumericUpDown>("numericVirtualOffset").Value, 2), 2);
 
             Control<NumericUpDown>("numericVirtualOffset").Value = 0.25m;

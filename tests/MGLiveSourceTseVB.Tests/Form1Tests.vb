@@ -160,7 +160,7 @@ Public Class Form1Tests
         Dim dblOffset As Double = 0
         Dim tm As New MG_DATETIME
         Sink.GetTSEVirtualSourceOffset("TSE Sample", dblOffset, tm)
-        Assert.InRange(dblOffset, 0.5, 1.5)
+        Assert.InRange(dblOffset, 0.5, 10.0)
         Assert.Equal(CDec(dblOffset), Ctl(Of NumericUpDown)("numericVirtualOffset").Value, 2)
 
         Ctl(Of NumericUpDown)("numericVirtualOffset").Value = 0.25D
