@@ -258,6 +258,17 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub BackupAudioDeviceGone_MessagesNameThatDevice_AndInitGoesOn()
+        Start()
+        Ui.Hardware("video|USB Video Capture|Composite", "audio|Line In (Audio Capture)|Line")
+        Click("buttonInit")
+        Assert.Equal(2, Ui.Messages.Count)
+        Assert.StartsWith("Error select 'HD Capture Card Audio' second audio device:", Ui.Messages(0))
+        Assert.StartsWith("Error select 'HD Capture Card Audio' third audio device:", Ui.Messages(1))
+        Assert.True(Live.IsStarted)
+    End Sub
+
+    <Fact>
     Public Sub MissingRegistryKeyOrTemplateFolder_LeavesCharacterGeneratorClosed()
         Registry.CurrentUser.DeleteSubKeyTree("Software\AlnoDex\MLCharGen", False)
         Start()
