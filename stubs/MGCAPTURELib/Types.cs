@@ -16,6 +16,13 @@ namespace MGCAPTURELib
         MOBLIN_AUDIO_FILTER = 2,
     }
 
+    /// <summary>The switch of EnableVideo/EnableAudio.</summary>
+    public enum eMGCaptureState
+    {
+        CAPTURE_OFF = 0,
+        CAPTURE_ON = 1,
+    }
+
     public enum eMGState
     {
         MGS_Empty = 0,
