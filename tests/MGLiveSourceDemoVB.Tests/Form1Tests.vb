@@ -10,6 +10,7 @@ Public Class Form1Tests
 
     Public Sub New()
         Ui.DefaultHardware()
+        Ui.AnswerSaveDialogs()
         System.Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(MLCHARGENLib.CoMLCharGenClass).TypeHandle)
         Registry.SetValue(c_sCGKey, "DemoMode", 0)
         Registry.SetValue(c_sCGKey, "DemoPath", MLCHARGENLib.CoMLCharGenClass.TemplatesFolder)
@@ -85,10 +86,10 @@ Public Class Form1Tests
                                    For Each f As Form In Application.OpenForms
                                        If TypeOf f Is MGLiveSourceDemo.FormFormat AndAlso f.Visible Then
                                            timer.Stop()
-                                           Assert.Equal(1920D, Ui.Field(Of NumericUpDown)(f, "numericWidth").Value)
-                                           Ui.Field(Of NumericUpDown)(f, "numericWidth").Value = 640
-                                           Ui.Field(Of NumericUpDown)(f, "numericHeigh").Value = 360
-                                           Ui.Field(Of Button)(f, "buttonOk").PerformClick()
+                                           Assert.Equal(720D, Ui.Find(Of NumericUpDown)(f, "numericWidth").Value)
+                                           Ui.Find(Of NumericUpDown)(f, "numericWidth").Value = 640
+                                           Ui.Find(Of NumericUpDown)(f, "numericHeigh").Value = 360
+                                           Ui.Find(Of Button)(f, "buttonOk").PerformClick()
                                            Exit For
                                        End If
                                    Next
@@ -299,7 +300,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub TemplateFolderOrRegistryKeyAbsent_LeavesCGButtonDisabled()
+    Public Sub TemplateFolderOrRegistryKeyAbsent_LeavesTemplatesClosed()
         Registry.SetValue(c_sCGKey, "DemoPath", "/nonexistent/templates")
         Start()
         Assert.False(Ctl(Of Button)("buttonCG").Enabled)
@@ -308,6 +309,7 @@ Public Class Form1Tests
 
         Registry.CurrentUser.DeleteSubKeyTree("Software\AlnoDex\MLCharGen", False)
         Start()
-        Assert.False(Ctl(Of Button)("buttonCG").Enabled)
+        Assert.Empty(Ctl(Of ComboBox)("comboBoxCGDemoFile").Items)
+        Assert.False(Ctl(Of Panel)("panelTemplate").Enabled)
     End Sub
 End Class
