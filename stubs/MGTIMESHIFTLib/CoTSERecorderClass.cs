@@ -42,8 +42,6 @@ namespace MGTIMESHIFTLib
 
         double CurPos { get { return m_dblEnd >= 0 ? m_dblEnd : Math.Min(m_dblStop, StartPos + m_watch.Elapsed.TotalSeconds); } }
 
-        public bool IsRunning { get { lock (m_lock) return m_dblEnd < 0; } }
-
         void Write(string _sState)
         {
             File.WriteAllLines(FileName, new string[] {
