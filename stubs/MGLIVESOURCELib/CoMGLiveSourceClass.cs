@@ -5,9 +5,9 @@
 //   audio: 48000 Hz 16 bit Stereo, 44100 Hz 16 bit Stereo, 32000 Hz 16 bit Stereo
 // Nothing is captured or rendered: the object keeps what it is told and reports it back, its clock runs
 // while started, levels and quality figures follow from that clock, and a still frame is 0 (no frame).
-// Filters added with AddFilter get a call OnSourceSample(double dblTime, int lMediaTime, int cbSize)
-// (when they have such a public method) for each frame (video) or 40 ms block (audio) while started,
-// on the thread that created this object.
+// Filters added with AddFilter (the grabbers of MLGRABBERLib) get a call Deliver(double dblTime,
+// int nMediaTime) (when they have such a public method) every 40 ms while started: video filters the
+// frame number, audio filters the time in ms, on the thread that created this object.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -389,12 +389,10 @@ namespace MGLIVESOURCELib
             Filter[] arrFilters;
             lock (m_arrFilters)
                 arrFilters = m_arrFilters.ToArray();
-            MG_VID_PROPS vid = VidProps(m_arrSlots[0]);
-            MG_AUD_PROPS aud = AudProps(m_arrSlots[1]);
             int nFrame = (int)(dblTime * FrameRate);
             foreach (Filter filter in arrFilters)
             {
-                MethodInfo mi = filter.Object.GetType().GetMethod("OnSourceSample", new Type[] { typeof(double), typeof(int), typeof(int) });
+                MethodInfo mi = filter.Object.GetType().GetMethod("Deliver", new Type[] { typeof(double), typeof(int) });
                 if (mi == null)
                     continue;
                 bool bVideo = filter.Type != eMGFilterType.eMGFT_Audio;
@@ -402,14 +400,13 @@ namespace MGLIVESOURCELib
                     continue;
                 if (!bVideo && (m_bAudio == 0 || m_arrSlots[1].Device == ""))
                     continue;
-                int cbSize = bVideo ? vid.nWidth * vid.nHeight * 2 : aud.nSamplesPerSec / 25 * aud.nChannels * aud.nBitsPerSample / 8;
                 if (bVideo)
                     m_nVideoSamples++;
                 else
                     m_nAudioSamples++;
                 try
                 {
-                    mi.Invoke(filter.Object, new object[] { dblTime, nFrame, cbSize });
+                    mi.Invoke(filter.Object, new object[] { dblTime, bVideo ? nFrame : (int)(dblTime * 1000) });
                 }
                 catch (TargetInvocationException)
                 {
