@@ -208,7 +208,7 @@ namespace MGCAPTURELib
         // Settings: "name" and "file-ext" of the format; "", "video", "audio" as key=value strings;
         // "key", "video::key", "audio::key" for one setting.
 
-        Dictionary<string, string> Section(string _sSection, bool _bCodec)
+        Dictionary<string, string> Section(string _sSection)
         {
             if (_sSection == "")
                 return m_mapMux;
@@ -235,12 +235,12 @@ namespace MGCAPTURELib
             else if (_sName == "file-ext")
                 _sValue = m_format.m_sExt;
             else if (_sName == "" || _sName == "video" || _sName == "audio")
-                _sValue = Join(Section(_sName, true));
+                _sValue = Join(Section(_sName));
             else
             {
                 string sSection, sKey;
                 Split(_sName, out sSection, out sKey);
-                if (!Section(sSection, true).TryGetValue(sKey, out _sValue))
+                if (!Section(sSection).TryGetValue(sKey, out _sValue))
                     throw new ArgumentException("No such property: " + _sName);
             }
         }
@@ -258,14 +258,14 @@ namespace MGCAPTURELib
             Dictionary<string, string> mapTarget;
             if (_sName == "" || _sName == "video" || _sName == "audio")
             {
-                mapTarget = Section(_sName, true);
+                mapTarget = Section(_sName);
                 mapNew = Parse(_sValue);
             }
             else
             {
                 string sSection, sKey;
                 Split(_sName, out sSection, out sKey);
-                mapTarget = Section(sSection, true);
+                mapTarget = Section(sSection);
                 if (string.IsNullOrEmpty(_sValue) && !mapTarget.ContainsKey(sKey))
                     return;
                 mapNew = new Dictionary<string, string>();
