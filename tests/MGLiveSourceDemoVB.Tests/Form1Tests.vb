@@ -240,6 +240,26 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub RecordMpeg_FormatCodecsPropertyPageFileSwitchStop()
+        Start()
+        Dim sFile As String = InitSource(".mp4")
+        Ctl(Of RadioButton)("OptionMpeg").Checked = True
+        Dim formats As ComboBox = Ctl(Of ComboBox)("comboBoxCapFormat")
+        formats.SelectedIndex = formats.FindStringExact("MP4")
+        Assert.Equal(New String() {"H.264"}, Ui.Texts(Ctl(Of ComboBox)("comboVidCodecCap").Items))
+        Dim mg = Obj(Of MGCAPTURELib.CoMGCaptureClass)("m_objMGCapture")
+        Click("buttonMuxProps")
+        Assert.Equal(MGCAPTURELib.eMGC_Type.MOBLIN_MUX_FILTER, mg.LastPropertyPage)
+        Click("buttonStartCap")
+        Assert.Empty(Ui.Messages)
+        Assert.Same(Live, mg.Source)
+        Click("buttonSwitchCap")
+        Click("buttonStopCap")
+        Assert.Equal(New String() {sFile, Path.ChangeExtension(sFile, Nothing) & "_001.mp4"}, mg.FilesWritten)
+        Assert.Contains("format=MP4", File.ReadAllText(sFile))
+    End Sub
+
+    <Fact>
     Public Sub StillFrame_NoFrame_SavesNothing()
         Start()
         InitSource()
