@@ -10,6 +10,8 @@ using MGDECKLINKLib;
 using MLCAPTUREASFLib;
 using AVICAPTURELib;
 using RTMPCAPTURELib;
+using MGO_INFO = MGPLAYOUTLib.MGO_INFO;
+using eMGState = MGPLAYOUTLib.eMGState;
 
 namespace SeamlessPlayback2
 {

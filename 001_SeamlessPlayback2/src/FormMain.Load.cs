@@ -89,6 +89,9 @@ namespace SeamlessPlayback2
             labelPosAll.Tag = 0;
             trackCurrent.Tag = 0;
 
+            checkLoop_CheckedChanged(checkLoop, EventArgs.Empty);
+            checkBoxDoubleBuffering_CheckedChanged(checkBoxDoubleBuffering, EventArgs.Empty);
+
             FillResolution();
             FillBack_and_MGSink();
             Fill_and_CheckCapture();

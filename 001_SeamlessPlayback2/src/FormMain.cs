@@ -10,6 +10,8 @@ using AVICAPTURELib;   //add reference to C:\Program Files\MediaLooks\MGBroadcas
 using MLGRABBERLib;    //add reference to C:\Program Files\MediaLooks\MGBroadcast\SDK\Interop.MLGrabber.dll
 using MLCHARGENLib;
 using RTMPCAPTURELib;  //add reference to C:\Program Files\MediaLooks\MGBroadcast\SDK\Interop.RTMPCapture.dll
+using MG_VID_PROPS = MGPLAYOUTLib.MG_VID_PROPS;
+using MG_AUD_PROPS = MGPLAYOUTLib.MG_AUD_PROPS;
 
 namespace SeamlessPlayback2
 {

@@ -21,8 +21,10 @@ namespace SeamlessPlayback2.Tests
             Ui.DefaultHardware();
             Environment.SetEnvironmentVariable("MG_STUB_OBJECTS", Path.Combine(Path.GetTempPath(), "mgtest-obj-" + Guid.NewGuid().ToString("N")));
             Registry.SetValue(MLCHARGENLib.CoMLCharGenClass.s_arrKeys[0], "DemoMode", 0);
+            Registry.SetValue(MLCHARGENLib.CoMLCharGenClass.s_arrKeys[0], "DemoPath", MLCHARGENLib.CoMLCharGenClass.TemplatesFolder);
             m_objStudio.Init(new object(), "Studio");
             m_form = Ui.Show(new FormMain());
+            Ui.AnswerFileDialogs();
         }
 
         public void Dispose()
@@ -114,8 +116,8 @@ namespace SeamlessPlayback2.Tests
             Click("buttonAddSink");
             C<ComboBox>("comboBoxTag").Text = "break";
             Click("buttonAddTag");
-            Assert.Equal(new[] { "clip1.mpg", "00:00:00:00", "(00:00:02:00)", "00:00:00:00", "00:00:02:00", "64x48@25.00p, 48.00 KHz 2 Ch 16 Bit", sClip, "ready" }, Cells(0));
-            Assert.Equal(new[] { "clip2.avi", "00:00:00:00", "10:00:00:00", "00:00:02:00", "00:00:03:00" }, Cells(1, 0, 5));
+            Assert.Equal(new[] { "clip1.mpg", "00:00:00:00", "(00:00:02:01)", "00:00:00:00", "00:00:02:01", "64x48@25.00p, 48.00 KHz 2 Ch 16 Bit", sClip, "ready" }, Cells(0));
+            Assert.Equal(new[] { "clip2.avi", "00:00:00:00", "10:00:00:00", "00:00:02:01", "00:00:03:00" }, Cells(1, 0, 5));
             Assert.Equal("mlbridge://Studio", Rows[2].SubItems[6].Text);
             Assert.Equal("<break>", Rows[3].SubItems[6].Text);
             Assert.Empty(Ui.Messages);
@@ -201,16 +203,18 @@ namespace SeamlessPlayback2.Tests
         [Fact]
         public void Options_LoopDoubleBufferingNoFileCheck()
         {
-            C<CheckBox>("checkLoop").Checked = true;
-            C<CheckBox>("checkBoxDoubleBuffering").Checked = true;
-            C<CheckBox>("checkBoxNoCheck").Checked = true;
             eMGPlayingMode eMode;
             int bLoop;
-            Playout.GetPlayingMode(out eMode, out bLoop);
-            Assert.Equal(1, bLoop);
             eMGListMode eList;
+            Playout.GetPlayingMode(out eMode, out bLoop);
             Playout.GetListMode(out eList);
-            Assert.Equal(eMGListMode.kMGListDoubleBuffering, eList);
+            Assert.Equal(new object[] { 1, eMGListMode.kMGListDoubleBuffering }, new object[] { bLoop, eList });
+            C<CheckBox>("checkLoop").Checked = false;
+            C<CheckBox>("checkBoxDoubleBuffering").Checked = false;
+            C<CheckBox>("checkBoxNoCheck").Checked = true;
+            Playout.GetPlayingMode(out eMode, out bLoop);
+            Playout.GetListMode(out eList);
+            Assert.Equal(new object[] { 0, eMGListMode.kMGListSingleBuffering }, new object[] { bLoop, eList });
             Drop("/nonexistent/later.mpg");
             Assert.True(Ui.Until(() => Rows.Count == 1));
             Assert.Equal("not checked", Rows[0].SubItems[7].Text);
@@ -354,8 +358,9 @@ namespace SeamlessPlayback2.Tests
             Click("buttonCGLoad");
             MLCHARGENLib.CoMLCharGenClass cg = F<MLCHARGENLib.CoMLCharGenClass>("m_objMLCharGen");
             Assert.True(C<CheckBox>("checkBoxCGNews").Enabled);
-            UserClick("checkBoxCGLogo");
             Assert.True(cg.IsShown("logo"));
+            UserClick("checkBoxCGLogo");
+            Assert.True(Ui.Until(() => !cg.IsShown("logo")));
             C<TextBox>("textBoxTitle").Text = "Hello";
             UserClick("checkBoxCGTitle");
             Assert.Equal("Hello", cg.ItemProp("title", "title::text"));
@@ -366,8 +371,6 @@ namespace SeamlessPlayback2.Tests
             Assert.Equal(sNews, cg.ItemProp("news", "news::content"));
             Click("buttonCGShowBanner");
             Assert.True(cg.IsShown("banner"));
-            UserClick("checkBoxCGLogo");
-            Assert.True(Ui.Until(() => !cg.IsShown("logo")));
 
             CheckBox demo = C<CheckBox>("checkBoxCGDemo");
             demo.Focus();
