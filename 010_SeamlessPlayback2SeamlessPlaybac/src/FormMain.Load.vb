@@ -44,6 +44,7 @@ Partial Public Class FormMain
         Try
             m_objMLCharGen = New MLCHARGENLib.CoMLCharGenClass()
             m_objPlayout.PluginsAdd(m_objMLCharGen, 0)
+            buttonCG.Enabled = True
         Catch ex As Exception
         End Try
         m_formCG = New FormCG()

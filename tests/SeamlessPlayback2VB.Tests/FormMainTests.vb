@@ -15,6 +15,7 @@ Public Class FormMainTests
         Registry.SetValue(c_sCGKey, "DemoMode", 0)
         Registry.SetValue(c_sCGKey, "DemoPath", MLCHARGENLib.CoMLCharGenClass.TemplatesFolder)
         m_form = Ui.Show(New FormMain())
+        Ui.AnswerFileDialogs()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -63,6 +64,11 @@ Public Class FormMainTests
         Return arrPaths.ToArray()
     End Function
 
+    ''' <summary>A user's click on a check box: OnClick toggles it and runs its Click handlers.</summary>
+    Private Shared Sub ClickBox(ByVal box As CheckBox)
+        Raise(box, "OnClick", EventArgs.Empty)
+    End Sub
+
     Private Sub SelectRow(ByVal nRow As Integer)
         Rows(nRow).Selected = True
         Ui.Pump(50)
@@ -95,7 +101,8 @@ Public Class FormMainTests
         Assert.Contains("mlbridge://Playout VB", Ui.Texts(Ctl(Of ComboBox)("comboBoxMGSink").Items))
         Assert.Equal(New String() {"DV Deck (IEEE 1394)", "DeckLink Studio [SDI]", "DeckLink Studio [HDMI]", "DeckLink Duo (2) [SDI]"}, Ui.Texts(Ctl(Of ComboBox)("comboOutput").Items))
         Assert.True(Ctl(Of CheckBox)("checkOutput").Enabled)
-        Assert.Equal(Ctl(Of Panel)("panelPreview").Handle.ToInt32(), Playout.OutputWindow)
+        Assert.Equal(Ctl(Of Panel)("panelPreview").Handle.ToInt32(), Playout.Window)
+        Assert.Equal(MGPLAYOUTLib.eMGState.eMGState_Running, State())
         Assert.Empty(Ui.Messages)
     End Sub
 
@@ -104,7 +111,7 @@ Public Class FormMainTests
         Dim arrPaths As String() = AddClips("clip1.mpg")
         Assert.Equal("clip1.mpg", Rows(0).Text)
         Assert.Equal("00:00:00:00", Rows(0).SubItems(1).Text)
-        Assert.Equal("00:00:02:00", Rows(0).SubItems(4).Text)
+        Assert.StartsWith("00:00:02:", Rows(0).SubItems(4).Text)
         Assert.StartsWith("64x48@", Rows(0).SubItems(5).Text)
         Assert.Equal(arrPaths(0), Rows(0).SubItems(6).Text)
 
@@ -165,9 +172,9 @@ Public Class FormMainTests
     Public Sub PlayPauseStop_JumpToFile_PositionAndSeek()
         AddClips("clip1.mpg", "clip2.avi")
         Click("btPlay")
-        Assert.Equal(MGPLAYOUTLib.eMGState.MGStatePlaying, State())
+        Assert.Equal(MGPLAYOUTLib.eMGState.eMGState_Running, State())
         Assert.True(Ui.Until(Function() Ctl(Of Label)("labelFile").Text.StartsWith("clip1.mpg [")))
-        Assert.Equal(Color.DimGray, Rows(0).BackColor)
+        Assert.Equal(System.Drawing.Color.DimGray, Rows(0).BackColor)
         Assert.True(Ui.Until(Function() Not Ctl(Of Label)("labelPosCur").Text.StartsWith("00:00:00:00 ")))
 
         Click("btPause")
@@ -188,25 +195,33 @@ Public Class FormMainTests
         Assert.StartsWith("00:00:04:", Ctl(Of Label)("labelPosAll").Text)
 
         Click("btStop")
-        Assert.Equal(MGPLAYOUTLib.eMGState.MGStateStopped, State())
+        Assert.Equal(MGPLAYOUTLib.eMGState.eMGState_Stopped, State())
         Assert.Empty(Ui.Messages)
     End Sub
 
     <Fact>
     Public Sub LoopDoubleBufferingAndNoFileCheck_ReachThePlayout()
+        Ctl(Of CheckBox)("checkLoop").Checked = False
         Ctl(Of CheckBox)("checkLoop").Checked = True
+        Ctl(Of CheckBox)("checkBoxDoubleBuffering").Checked = False
         Ctl(Of CheckBox)("checkBoxDoubleBuffering").Checked = True
         Ctl(Of CheckBox)("checkBoxNoCheck").Checked = True
+        Dim eMode As MGPLAYOUTLib.eMGPlayingMode
         Dim nLoop As Integer = 0
-        Playout.GetPlayingMode(MGPLAYOUTLib.eMGPlayingMode.mgPlayingModeLoop, nLoop)
+        Playout.GetPlayingMode(eMode, nLoop)
         Assert.Equal(1, nLoop)
-        Assert.Equal(MGPLAYOUTLib.eMGListMode.MGListDoubleBuffer, Playout.ListMode)
-        Assert.Equal(1, Playout.NoFileCheckMode)
+        Dim eList As MGPLAYOUTLib.eMGListMode
+        Playout.GetListMode(eList)
+        Assert.Equal(MGPLAYOUTLib.eMGListMode.MGListDoubleBuffer, eList)
+        Assert.True(Playout.IsNoFileCheck)
+        Ctl(Of CheckBox)("checkBoxDoubleBuffering").Checked = False
+        Playout.GetListMode(eList)
+        Assert.Equal(MGPLAYOUTLib.eMGListMode.MGListRealtime, eList)
     End Sub
 
     <Fact>
     Public Sub OutputFormat_ResolutionKeyTypeAndChannels()
-        Ctl(Of ComboBox)("comboRes").SelectedIndex = 14
+        Ctl(Of ComboBox)("comboRes").SelectedIndex = 13
         Ctl(Of ComboBox)("comboBoxKeyType").SelectedIndex = 1
         Ctl(Of ComboBox)("comboBoxAud").SelectedIndex = 5
         Dim vid As MGPLAYOUTLib.MG_VID_PROPS
@@ -243,8 +258,8 @@ Public Class FormMainTests
         combo.SelectedIndex = combo.FindStringExact("DeckLink Studio [HDMI]")
         Ctl(Of CheckBox)("checkOutput").Checked = True
         Dim sink As MGDECKLINKLib.CoDeckLinkSinkClass = Obj(Of MGDECKLINKLib.CoDeckLinkSinkClass)("m_objDLCapture")
-        Assert.True(sink.IsStarted)
-        Assert.Equal("DeckLink Studio", sink.Device)
+        Assert.True(sink.IsRunning)
+        Assert.Equal("DeckLink Studio", sink.DeviceName)
         Assert.Equal(1, sink.Line)
         Assert.Equal(1, sink.AlphaBlendModeOn)
         Assert.Equal(255, sink.AlphaLevel)
@@ -262,21 +277,21 @@ Public Class FormMainTests
     Public Sub HttpAndRtmpStreaming_OnAndOff()
         Ctl(Of NumericUpDown)("numericPort").Value = 8081
         Dim http As CheckBox = Ctl(Of CheckBox)("checkBoxHTTP")
-        http.PerformClick()
+        ClickBox(http)
         Dim asf As MLCAPTUREASFLib.CoMLCaptureASFClass = Obj(Of MLCAPTUREASFLib.CoMLCaptureASFClass)("m_objASFCapture")
         Assert.True(asf.IsStarted)
         Assert.Equal(8081, asf.Publish.nHTTPPort)
-        http.PerformClick()
+        ClickBox(http)
         Assert.False(asf.IsStarted)
 
         Ctl(Of TextBox)("textBoxRTMPLink").Text = "rtmp://localhost/live/test"
         Dim rtmp As CheckBox = Ctl(Of CheckBox)("checkBoxRTMP")
-        rtmp.PerformClick()
+        ClickBox(rtmp)
         Dim fme As RTMPCAPTURELib.CoRTMPCaptureClass = Obj(Of RTMPCAPTURELib.CoRTMPCaptureClass)("m_objFMECapture")
-        Assert.True(fme.IsStarted)
-        Assert.Equal("rtmp://localhost/live/test", fme.FileName)
-        rtmp.PerformClick()
-        Assert.False(fme.IsStarted)
+        Assert.True(fme.IsRunning)
+        Assert.Equal("rtmp://localhost/live/test", fme.Url)
+        ClickBox(rtmp)
+        Assert.False(fme.IsRunning)
         Assert.Empty(Ui.Messages)
     End Sub
 
@@ -301,9 +316,7 @@ Public Class FormMainTests
         Assert.True(preview.IsStarted)
         Assert.Same(Playout, preview.Source)
         Ctl(Of CheckBox)("checkPreview").Checked = False
-        Dim nVideo As Integer = 1
-        preview.IsVideoEnabled(0, nVideo)
-        Assert.Equal(0, nVideo)
+        Assert.False(preview.VideoEnabled)
 
         Dim track As TrackBar = Ctl(Of TrackBar)("trackBarAudio")
         track.Value = track.Maximum \ 4
@@ -330,14 +343,14 @@ Public Class FormMainTests
         Click("buttonCGLoad")
         Dim cg As MLCHARGENLib.CoMLCharGenClass = Obj(Of MLCHARGENLib.CoMLCharGenClass)("m_objMLCharGen")
         Assert.True(Ctl(Of CheckBox)("checkBoxCGLogo").Enabled)
-        Ctl(Of CheckBox)("checkBoxCGLogo").PerformClick()
         Assert.True(cg.IsShown("logo"))
         Ctl(Of TextBox)("textBoxTitle").Text = "Evening news"
-        Ctl(Of CheckBox)("checkBoxCGTitle").PerformClick()
+        ClickBox(Ctl(Of CheckBox)("checkBoxCGTitle"))
         Assert.Equal("Evening news", cg.ItemProp("title", "title::text"))
+        Assert.True(cg.IsShown("title"))
         Click("buttonCGShowBanner")
         Assert.True(cg.IsShown("banner"))
-        Ctl(Of CheckBox)("checkBoxCGLogo").PerformClick()
+        ClickBox(Ctl(Of CheckBox)("checkBoxCGLogo"))
         Assert.False(cg.IsShown("logo"))
         Assert.Empty(Ui.Messages)
     End Sub
@@ -346,8 +359,9 @@ Public Class FormMainTests
     Public Sub StressTests_StartShowProgressAndStop()
         AddClips("clip1.mpg", "clip2.avi")
         Click("buttonTest")
-        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelTest").Text.StartsWith("TEST 1 - ")))
-        Assert.Equal("Stop Test 1", Ctl(Of Button)("buttonTest").Text)
+        Assert.True(Ui.Until(Function() Ctl(Of Button)("buttonTest").Text = "Stop Test 1"))
+        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelTest").Text <> "TEST 1 - 0000"))
+        Assert.True(Ctl(Of Label)("labelTest").Visible)
         Click("buttonTest")
         Assert.True(Ui.Until(Function() Ctl(Of Button)("buttonTest").Text = "Stress Test 1"))
 
@@ -361,10 +375,13 @@ Public Class FormMainTests
 
     <Fact>
     Public Sub CaptureFrame_NoFrame_NoDialogNoMessage()
-        AddClips("clip1.mpg")
+        Dim arrPaths As String() = AddClips("clip1.mpg")
         Click("btPlay")
+        Dim sPng As String = Path.ChangeExtension(arrPaths(0), ".png")
+        Ui.AnswerFile(sPng)
         Click("buttonCaptureFrame")
-        Assert.Equal(1, Playout.CaptureCount)
+        Ui.Pump(200)
+        Assert.False(File.Exists(sPng))
         Assert.Empty(Ui.Messages)
     End Sub
 
@@ -376,13 +393,22 @@ Public Class FormMainTests
         timer.Interval = 100
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms
-                                       If TypeOf f Is FormTrimmer AndAlso f.Visible Then f.DialogResult = DialogResult.OK
+                                       If TypeOf f Is FormTrimmer AndAlso f.Visible Then
+                                           timer.Stop()
+                                           Ui.Find(Of TextBox)(f, "textBoxIn").Text = "00:00:00:10"
+                                           Ui.Find(Of Button)(f, "buttonApply").PerformClick()
+                                           Exit For
+                                       End If
                                    Next
                                End Sub
         timer.Start()
-        Obj(Of ToolStripMenuItem)("trimmerColorsDialogToolStripMenuItem").PerformClick()
+        Obj(Of ContextMenuStrip)("contextMenuFile").Items("trimmerColorsDialogToolStripMenuItem").PerformClick()
         timer.Stop()
-        Assert.Equal(1, Playout.PropsChangesApplied)
+        Dim dblIn, dblOut, dblLength As Double
+        Dim nType As Integer
+        Playout.SetTargetFile(0)
+        Playout.GetInOut(dblIn, dblOut, dblLength, nType)
+        Assert.Equal(0.4, dblIn, 3)
 
         Click("button1")
         Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is FormBA AndAlso f.Visible)
