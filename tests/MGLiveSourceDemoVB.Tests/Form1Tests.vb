@@ -311,6 +311,18 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub CharacterGenerator_TemplateWithoutLogo_DisablesOnlyLogo()
+        Start()
+        Dim sFile As String = Path.Combine(Path.GetDirectoryName(Ui.DataFile("clip1.mpg")), "title.ml-cgc")
+        File.WriteAllLines(sFile, New String() {"[title]", "title::text=Title"})
+        Ctl(Of ComboBox)("comboBoxCGDemoFile").SelectedIndex = 1
+        Ui.AnswerFile(sFile)
+        Click("buttonCGLoad")
+        Assert.False(Ctl(Of CheckBox)("checkBoxCGLogo").Enabled)
+        Assert.True(Ctl(Of CheckBox)("checkBoxCGTitle").Enabled)
+    End Sub
+
+    <Fact>
     Public Sub NoVideoDevice_IsReported()
         Ui.Hardware("audio|Line In (Audio Capture)|Line")
         Start()
