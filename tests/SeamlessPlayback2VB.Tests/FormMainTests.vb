@@ -107,6 +107,16 @@ Public Class FormMainTests
     End Sub
 
     <Fact>
+    Public Sub Start_WithoutCGRegistryKey_StartsWithDemoModeOff()
+        Registry.CurrentUser.DeleteSubKeyTree("Software\MediaLooks\MLCharGen", False)
+        Using form As FormMain = Ui.Show(New FormMain())
+            Assert.False(Ui.Find(Of CheckBox)(form, "checkBoxCGDemo").Checked)
+            Assert.True(Ui.Find(Of Button)(form, "buttonCGConfig").Enabled)
+        End Using
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
     Public Sub AddFileSinkAndTag_ShowRows()
         Dim arrPaths As String() = AddClips("clip1.mpg")
         Assert.Equal("clip1.mpg", Rows(0).Text)
@@ -171,10 +181,13 @@ Public Class FormMainTests
     <Fact>
     Public Sub PlayPauseStop_JumpToFile_PositionAndSeek()
         AddClips("clip1.mpg", "clip2.avi")
+        Click("btStop")
+        SelectRow(1)
+        Obj(Of ContextMenuStrip)("contextMenuFile").Items("switchToFileToolStripMenuItem").PerformClick()
         Click("btPlay")
         Assert.Equal(MGPLAYOUTLib.eMGState.eMGState_Running, State())
-        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelFile").Text.StartsWith("clip1.mpg [")))
-        Assert.Equal(System.Drawing.Color.DimGray, Rows(0).BackColor)
+        Assert.StartsWith("clip2.avi [", Ctl(Of Label)("labelFile").Text)
+        Assert.Equal(System.Drawing.Color.DimGray, Rows(1).BackColor)
         Assert.True(Ui.Until(Function() Not Ctl(Of Label)("labelPosCur").Text.StartsWith("00:00:00:00 ")))
 
         Click("btPause")
@@ -183,10 +196,10 @@ Public Class FormMainTests
         Click("btPause")
         Assert.Equal("Pause", Ctl(Of Button)("btPause").Text)
 
-        SelectRow(1)
+        SelectRow(0)
         Raise(Ctl(Of ListView)("listFiles"), "OnDoubleClick", EventArgs.Empty)
-        Assert.Equal(1, PlayedFile())
-        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelFile").Text.StartsWith("clip2.avi [")))
+        Assert.Equal(0, PlayedFile())
+        Assert.True(Ui.Until(Function() Ctl(Of Label)("labelFile").Text.StartsWith("clip1.mpg [")))
 
         Dim track As TrackBar = Ctl(Of TrackBar)("trackAll")
         track.Value = 900
