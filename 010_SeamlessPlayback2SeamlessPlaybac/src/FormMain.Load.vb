@@ -4,6 +4,10 @@ Imports MGDECKLINKLib
 Partial Public Class FormMain
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Creates the playout (its video on the preview panel) and the objects around it, joins the
+    ''' handlers that no Handles clause joins, and fills the lists.
+    ''' </summary>
     Private Sub FormMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Handlers that the designer leaves unjoined
         AddHandler textBoxIn.KeyDown, AddressOf textBoxIn_KeyDown
@@ -24,7 +28,7 @@ Partial Public Class FormMain
             m_objPlayout.SetBackground("bars")
             m_objPlayout.Start(0)
         Catch ex As Exception
-            MessageBox.Show(Me, "Error initialize MediaLooks MG Playout module:" + ChrW(10) + ex.ToString(), "MediaLooks MG Playout Demo")
+            MessageBox.Show(Me, "Error initialize MG Playout module:" + ChrW(10) + ex.ToString(), "MG Playout Demo")
             Return
         End Try
 
