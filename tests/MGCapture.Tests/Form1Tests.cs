@@ -13,11 +13,12 @@ namespace MGCapture.Tests
     {
         readonly MGPLAYOUTLib.CoMGPlayoutClass m_objPlayout = new MGPLAYOUTLib.CoMGPlayoutClass();
         readonly MGCapture.Form1 m_form;
-        readonly string m_sDir = Path.GetDirectoryName(Ui.DataFile("clip1.mpg"));
+        readonly string m_sDir = Path.Combine(Path.GetTempPath(), "mgcapture-" + Guid.NewGuid().ToString("N"));
 
         public Form1Tests()
         {
             Ui.DefaultHardware();
+            Directory.CreateDirectory(Path.Combine(m_sDir, "objects"));
             Environment.SetEnvironmentVariable("MG_STUB_OBJECTS", Path.Combine(m_sDir, "objects"));
             m_objPlayout.Init(null, "Studio");
             // An object of another running program (process 1) that is not running.
@@ -53,7 +54,6 @@ namespace MGCapture.Tests
 
         void Connect()
         {
-            Row("Studio");
             foreach (ListViewItem item in Control<ListView>("listSinks").Items)
                 item.Selected = item.Text == "Studio";
             Control<Button>("buttonConnect").PerformClick();
