@@ -90,6 +90,8 @@ Partial Public Class FormMain
         UpdateDemoMode()
         UpdateCompositions()
         UpdateCheckState()
+        checkLoop_CheckedChanged(checkLoop, EventArgs.Empty)
+        checkBoxDoubleBuffering_CheckedChanged(checkBoxDoubleBuffering, EventArgs.Empty)
 
         timerVU.Enabled = True
         timerStat.Enabled = True

@@ -214,10 +214,6 @@ Public Class FormMainTests
 
     <Fact>
     Public Sub LoopDoubleBufferingAndNoFileCheck_ReachThePlayout()
-        Ctl(Of CheckBox)("checkLoop").Checked = False
-        Ctl(Of CheckBox)("checkLoop").Checked = True
-        Ctl(Of CheckBox)("checkBoxDoubleBuffering").Checked = False
-        Ctl(Of CheckBox)("checkBoxDoubleBuffering").Checked = True
         Ctl(Of CheckBox)("checkBoxNoCheck").Checked = True
         Dim eMode As MGPLAYOUTLib.eMGPlayingMode
         Dim nLoop As Integer = 0
@@ -230,6 +226,9 @@ Public Class FormMainTests
         Ctl(Of CheckBox)("checkBoxDoubleBuffering").Checked = False
         Playout.GetListMode(eList)
         Assert.Equal(MGPLAYOUTLib.eMGListMode.MGListRealtime, eList)
+        Ctl(Of CheckBox)("checkLoop").Checked = False
+        Playout.GetPlayingMode(eMode, nLoop)
+        Assert.Equal(0, nLoop)
     End Sub
 
     <Fact>
