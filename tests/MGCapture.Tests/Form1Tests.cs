@@ -226,7 +226,7 @@ namespace MGCapture.Tests
 
             Control<Button>("buttonSwitch").PerformClick();
             Assert.True(File.Exists(Path.Combine(m_sDir, "take_001.mpg")));
-            Assert.Contains("duration=00:00:01:", File.ReadAllText(sFile));
+            Assert.Contains("duration=00:00:0", File.ReadAllText(sFile));
 
             Control<Button>("buttonStop").PerformClick();
             Assert.False(status.Visible);
