@@ -1,7 +1,8 @@
 // Stand-in for the SDK's MGPLAYOUTLib library: the playout object as a plain managed class (no COM here).
 // It keeps its playlist (files, tags "<...>", mlbridge:// sinks), in/out points, output format and
-// transport state; Init makes it findable by other programs (mlbridge://name) until Close. While running, a timer advances the position through the list and raises the events
-// (16 = file opened, 32769 = position, 1 = complete) through the creator's SynchronizationContext.
+// transport state; Init makes it findable by other programs (mlbridge://name) until Close. While
+// running, a timer advances the position through the list and raises the events (16 = file opened,
+// 32769 = position, 1 = complete) through the creator's SynchronizationContext.
 // Durations, frame sizes and audio formats of files are read with TagLibSharp; a missing or unreadable
 // file is refused. Positions are in 100-ns units, in/out points in seconds.
 using System;
