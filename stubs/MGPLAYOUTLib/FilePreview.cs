@@ -2,6 +2,7 @@
 // hands back for one playlist entry, with the interfaces the trimmer casts it to. It renders nothing: it
 // keeps the in/out points, audio gains, brightness/contrast, colour, cropping, borders and the video
 // overrides it is given; its position runs on the clock while it plays (within in/out, looping if told).
+// Its state is running or stopped: a paused preview is a still at its position, and reads as stopped.
 // ApplyPropsChanges copies what it holds back to its entry. Positions are in 100-ns units, in/out in seconds.
 using System;
 using System.Diagnostics;
@@ -215,8 +216,8 @@ namespace MGPLAYOUTLib
             {
                 Check();
                 Advance();
-                m_watch.Stop();
-                m_eState = eMGState.eMGState_IN_PAUSE;
+                m_watch.Reset();
+                m_eState = eMGState.eMGState_Stopped;
             }
         }
 

@@ -137,6 +137,7 @@ namespace MGPLAYOUTLib
     public struct MGO_INFO
     {
         public eMGState eState;
+        public double dblFPS;
     }
 
     public struct MG_VID_QUALITY
