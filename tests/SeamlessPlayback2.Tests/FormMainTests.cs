@@ -104,6 +104,9 @@ namespace SeamlessPlayback2.Tests
                 Ui.Texts(C<ComboBox>("comboOutput").Items));
             Assert.Equal(eMGState.eMGState_Running, State());
             Assert.Equal(C<Panel>("panelPreview").Handle.ToInt32(), Playout.Window);
+            Assert.NotNull(C<Button>("buttonUp").Image);
+            Assert.NotNull(C<PictureBox>("pictureLogo").Image);
+            Assert.Equal(1, F<ImageList>("imageIcons").Images.Count);
             Assert.Empty(Ui.Messages);
         }
 
