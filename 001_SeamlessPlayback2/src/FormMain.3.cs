@@ -556,8 +556,8 @@ namespace SeamlessPlayback2
                 int nPlayedFile=0;
                 m_objPlayout.GetPlayedFile(out nPlayedFile);
 
-                // trackCurrent.Tag holds the file index set by UpdateCurrentFile; the cast throws
-                // before that has run.
+                // trackCurrent.Tag holds the file index set by UpdateCurrentFile (0 from the form's
+                // Load until then).
                 int nCurrentFile = (int)trackCurrent.Tag;
 
                 // The playlist position is not pushed into trackAll while the user holds its
