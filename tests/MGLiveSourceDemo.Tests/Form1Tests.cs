@@ -9,7 +9,7 @@ using TestKit;
 using Xunit;
 using Form1 = demo005::MGLiveSourceDemo.Form1;
 
-namespace MGLiveSourceDemo.Tests
+namespace MGLiveSourceDemoCS.Tests
 {
     // 005 Live Source Demo (C#), driven through its real Form1 as Main starts it.
     public class Form1Tests : IDisposable
@@ -23,6 +23,7 @@ namespace MGLiveSourceDemo.Tests
             Ui.DefaultHardware();
             Directory.CreateDirectory(m_sDir);
             m_form = Ui.Show(new Form1());
+            Ui.AnswerSaveDialogs();
         }
 
         public void Dispose()
@@ -223,11 +224,11 @@ namespace MGLiveSourceDemo.Tests
             Assert.True(C<ComboBox>("comboBoxCapFormat").Items.Count > 0);
             string sExt;
             mg.GetProperties("file-ext", out sExt);
-            Record("file" + sExt, () => mg.Files);
+            Record("file" + sExt, () => mg.FilesWritten);
             Click("buttonMuxProps");
-            Click("buttonVProps");
+            Assert.Equal(MGCAPTURELib.eMGC_Type.eMGCForceVMuxProperty, mg.LastPropertyPage);
             Click("buttonAProps");
-            Assert.Equal(3, mg.PropertiesPageCount);
+            Assert.Equal(MGCAPTURELib.eMGC_Type.eMGCForceACodecProperty, mg.LastPropertyPage);
         }
 
         [Fact]
