@@ -353,8 +353,6 @@ namespace MGPLAYOUTLib
             m_settings.m_arrGain[_nChannel] = _dblGain;
         }
 
-        public double[] Gains { get { return (double[])m_settings.m_arrGain.Clone(); } }
-
         /// <summary>Level in dB: -20 dB plus the gain while a file with audio plays, else silence (-100).</summary>
         public void GetAudioLevel(int _nChannel, ref double _dblLevel)
         {
