@@ -98,6 +98,7 @@ namespace MLCAPTUREASFLib
         string m_sFileName;
         eMGState m_eState;
         int m_nStartFlags;
+        bool m_bSourceRan;
         readonly List<string> m_arrFiles = new List<string>();
         readonly CaptureFile m_file;
 
@@ -228,6 +229,7 @@ namespace MLCAPTUREASFLib
                 m_arrFiles.Add(sFile);
             }
             m_nStartFlags = _nFlags;
+            m_bSourceRan = false;
             m_eState = eMGState.MG_ST_RUNNING;
         }
 
@@ -255,16 +257,40 @@ namespace MLCAPTUREASFLib
             m_sFileName = null;
         }
 
-        /// <summary>The state; a running capture whose source reports it is no longer started has completed.</summary>
+        /// <summary>The state; a running capture whose source was seen running and now reports it has
+        /// stopped (its bool IsStarted, or the eState of its GetInfo named as a stopped state) has completed.</summary>
         public void GetInfo(ref MGO_INFO _pInfo)
         {
             if (m_eState == eMGState.MG_ST_RUNNING && m_objSource != null)
             {
-                PropertyInfo pi = m_objSource.GetType().GetProperty("IsStarted", typeof(bool));
-                if (pi != null && !(bool)pi.GetValue(m_objSource, null))
+                bool? bStopped = SourceStopped(m_objSource);
+                if (bStopped == false)
+                    m_bSourceRan = true;
+                else if (bStopped == true && m_bSourceRan)
                     Stop();
             }
             _pInfo.eState = m_eState;
+        }
+
+        static bool? SourceStopped(object _pSource)
+        {
+            PropertyInfo pi = _pSource.GetType().GetProperty("IsStarted", typeof(bool));
+            if (pi != null)
+                return !(bool)pi.GetValue(_pSource, null);
+            MethodInfo mi = _pSource.GetType().GetMethod("GetInfo");
+            if (mi == null || mi.GetParameters().Length != 1 || !mi.GetParameters()[0].ParameterType.IsByRef)
+                return null;
+            object[] arrArgs = { null };
+            mi.Invoke(_pSource, arrArgs);
+            FieldInfo fi = arrArgs[0] == null ? null : arrArgs[0].GetType().GetField("eState");
+            if (fi == null || !fi.FieldType.IsEnum)
+                return null;
+            object state = fi.GetValue(arrArgs[0]);
+            long nState = Convert.ToInt64(state);
+            foreach (string sName in Enum.GetNames(fi.FieldType))
+                if (Convert.ToInt64(Enum.Parse(fi.FieldType, sName)) == nState && sName.IndexOf("stop", StringComparison.OrdinalIgnoreCase) >= 0)
+                    return true;
+            return false;
         }
 
         // ---- what the object was told, read back ----
