@@ -313,7 +313,7 @@ Partial Public Class Form1
             ' A video device failure aborts initialization, and so does a primary audio failure
             ' (298). Failures of the second and third audio devices at 306 and 314 are only
             ' reported, and initialization continues.
-            MessageBox.Show("Error select '" & comboVidDevice.SelectedItem.ToString() & "' video device:" & vbLf & ex.ToString, "MGLiveSource Broadcasting Demo")
+            MessageBox.Show("Error select '" & comboVidDevice.Text & "' video device:" & vbLf & ex.ToString, "MGLiveSource Broadcasting Demo")
             Exit Sub
         End Try
 

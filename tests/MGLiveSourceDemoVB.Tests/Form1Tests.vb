@@ -323,12 +323,15 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub NoVideoDevice_IsReported()
+    Public Sub NoVideoDevice_IsReported_InitStaysClosed()
         Ui.Hardware("audio|Line In (Audio Capture)|Line")
         Start()
         Assert.Contains("No video capture device available", Ui.Messages)
         Assert.Equal(0, Ctl(Of ComboBox)("comboVidDevice").Items.Count)
+        Click("buttonInit")
+        Assert.StartsWith("Error select '' video device", Ui.LastMessage)
         Assert.False(Live.IsInit)
+        Assert.True(Ctl(Of Button)("buttonInit").Enabled)
     End Sub
 
     <Fact>
