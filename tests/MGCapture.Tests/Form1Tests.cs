@@ -24,7 +24,6 @@ namespace MGCapture.Tests
             // An object of another running program (process 1) that is not running.
             File.WriteAllLines(Path.Combine(m_sDir, "objects", "1-remote.obj"), new[] { "Remote", "video", "MGPlayout", "0" });
             m_form = Ui.Show(new MGCapture.Form1());
-            Ui.AnswerFileDialogs();
         }
 
         public void Dispose()

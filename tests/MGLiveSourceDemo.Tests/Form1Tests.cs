@@ -23,7 +23,6 @@ namespace MGLiveSourceDemoCS.Tests
             Ui.DefaultHardware();
             Directory.CreateDirectory(m_sDir);
             m_form = Ui.Show(new Form1());
-            Ui.AnswerSaveDialogs();
         }
 
         public void Dispose()

@@ -10,7 +10,6 @@ Public Class Form1Tests
 
     Public Sub New()
         Ui.DefaultHardware()
-        Ui.AnswerFileDialogs()
         System.Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(MLCHARGENLib.CoMLCharGenClass).TypeHandle)
         Registry.SetValue(c_sCGKey, "DemoMode", 0)
         Registry.SetValue(c_sCGKey, "DemoPath", MLCHARGENLib.CoMLCharGenClass.TemplatesFolder)

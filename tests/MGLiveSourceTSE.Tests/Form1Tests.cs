@@ -37,7 +37,6 @@ namespace MGLiveSourceTSE.Tests
         Form1 Start()
         {
             m_form = Ui.Show(new Form1());
-            Ui.AnswerFileDialogs();
             return m_form;
         }
         T Control<T>(string sName) where T : Control { return Ui.Find<T>(m_form, sName); }

@@ -29,7 +29,6 @@ Public Class Form1Tests
 
     Private Sub Start()
         m_form = Ui.Show(New Global.MGLiveSourceTseVB.MGLiveSourceTSE.Form1())
-        Ui.AnswerFileDialogs()
     End Sub
 
     Private Function Ctl(Of T As Control)(ByVal sName As String) As T

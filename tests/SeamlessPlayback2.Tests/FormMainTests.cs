@@ -24,7 +24,6 @@ namespace SeamlessPlayback2.Tests
             Registry.SetValue(MLCHARGENLib.CoMLCharGenClass.s_arrKeys[0], "DemoPath", MLCHARGENLib.CoMLCharGenClass.TemplatesFolder);
             m_objStudio.Init(new object(), "Studio");
             m_form = Ui.Show(new FormMain());
-            Ui.AnswerFileDialogs();
         }
 
         public void Dispose()

@@ -15,7 +15,6 @@ Public Class FormMainTests
         Registry.SetValue(c_sCGKey, "DemoMode", 0)
         Registry.SetValue(c_sCGKey, "DemoPath", MLCHARGENLib.CoMLCharGenClass.TemplatesFolder)
         m_form = Ui.Show(New FormMain())
-        Ui.AnswerFileDialogs()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -121,13 +121,15 @@ namespace TestKit
                     form.DialogResult = m_queueAnswers.Count > 0 ? m_queueAnswers.Dequeue() : DialogResult.OK;
                     form.Close();
                 }
-                else if (form.Modal && FindFileBox(form) != null)
+                else if (form.Modal && form.Visible && HasFileLabel(form))
                 {
-                    ComboBox box = FindFileBox(form);
-                    if (m_queueFiles.Count > 0)
+                    // Mono's file dialog: the file name box is its one editable combo box (the file
+                    // types list is a drop-down list); the buttons read Open/Save, with or without '&'.
+                    ComboBox box = FileNameBox(form);
+                    if (box != null && m_queueFiles.Count > 0)
                     {
                         box.Text = m_queueFiles.Dequeue();
-                        FindButton(form, "&Open", "&Save").PerformClick();
+                        FindButton(form, "&Open", "&Save", "Open", "Save").PerformClick();
                     }
                     else
                         FindButton(form, "&Cancel", "Cancel").PerformClick();
@@ -141,13 +143,11 @@ namespace TestKit
                 yield return form;
         }
 
-        static ComboBox FindFileBox(Control parent)
+        static ComboBox FileNameBox(Control parent)
         {
             foreach (Control c in parent.Controls)
-            {
-                if (c is ComboBox && c.GetType() == typeof(ComboBox) && c.Parent == parent && HasFileLabel(parent))
+                if (c.GetType() == typeof(ComboBox) && ((ComboBox)c).DropDownStyle == ComboBoxStyle.DropDown)
                     return (ComboBox)c;
-            }
             return null;
         }
 
