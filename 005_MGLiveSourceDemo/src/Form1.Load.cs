@@ -54,7 +54,7 @@ namespace MGLiveSourceDemo
 			try
 			{
 				m_objMLCharGen = new CoMLCharGenClass();
-				m_objMGLiveSource.AddFilter(eMGFilterType.eMGFT_Video, m_objMLCharGen, "AlnoDex Character Generator");
+				m_objMGLiveSource.AddFilter(eMGFilterType.eMGFT_Video, m_objMLCharGen, "Character Generator");
 				m_formCG = new FormCG();
 				m_formCG.m_pMLCharGen = m_objMLCharGen;
 				buttonCG.Enabled = true;

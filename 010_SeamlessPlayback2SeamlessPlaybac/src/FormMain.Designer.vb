@@ -894,12 +894,12 @@ Partial Class FormMain
         '
         Me.saveFileDialog.DefaultExt = "mlp"
         Me.saveFileDialog.FileName = "playlist.mlp"
-        Me.saveFileDialog.Filter = "MediaLooks MG Playout Files (*.mlp) | *.mlp"
+        Me.saveFileDialog.Filter = "MG Playout Files (*.mlp) | *.mlp"
         '
         ' openFileDialog
         '
         Me.openFileDialog.DefaultExt = "mlp"
-        Me.openFileDialog.Filter = "MediaLooks MG Playout Files (*.mlp) | *.mlp"
+        Me.openFileDialog.Filter = "MG Playout Files (*.mlp) | *.mlp"
         '
         ' toolTipTest
         '
@@ -1668,8 +1668,7 @@ Partial Class FormMain
         Me.labelInfo.Name = "labelInfo"
         Me.labelInfo.Size = New System.Drawing.Size(190, 45)
         Me.labelInfo.TabIndex = 41
-        Me.labelInfo.Text = "MediaLooks MG Playout Demo Copyright 2006-2011 MediaLooks http://www.medialooks.c" & _
-            "om "
+        Me.labelInfo.Text = "MG Playout Demo"
         Me.labelInfo.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         ' checkBoxBADemo
@@ -1733,7 +1732,7 @@ Partial Class FormMain
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.Name = "FormMain"
-        Me.Text = "Broadcast Automation Platform - MediaLooks MG Playout Demo"
+        Me.Text = "Broadcast Automation Platform - MG Playout Demo"
         CType(Me.trackAll, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.trackCurrent, System.ComponentModel.ISupportInitialize).EndInit()
         Me.panelPreview.ResumeLayout(False)

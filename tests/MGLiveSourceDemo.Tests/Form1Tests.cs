@@ -14,7 +14,7 @@ namespace MGLiveSourceDemoCS.Tests
     // 005 Live Source Demo (C#), driven through its real Form1 as Main starts it.
     public class Form1Tests : IDisposable
     {
-        const string CG_KEY = "HKEY_CURRENT_USER\\Software\\AlnoDex\\MLCharGen";
+        static readonly string CG_KEY = MLCHARGENLib.CoMLCharGenClass.s_arrKeys[1];
         readonly Form1 m_form;
         readonly string m_sDir = Path.Combine(Path.GetTempPath(), "mgtest-" + Guid.NewGuid().ToString("N"));
 

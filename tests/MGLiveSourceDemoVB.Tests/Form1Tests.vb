@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 Public Class Form1Tests
     Implements IDisposable
 
-    Const c_sCGKey As String = "HKEY_CURRENT_USER\Software\AlnoDex\MLCharGen"
+    Shared ReadOnly c_sCGKey As String = MLCHARGENLib.CoMLCharGenClass.s_arrKeys(1)
     Private m_form As MGLiveSourceDemo.Form1
 
     Public Sub New()
@@ -341,7 +341,7 @@ Public Class Form1Tests
         m_form.Close()
         m_form.Dispose()
 
-        Registry.CurrentUser.DeleteSubKeyTree("Software\AlnoDex\MLCharGen", False)
+        Registry.CurrentUser.DeleteSubKeyTree(c_sCGKey.Substring("HKEY_CURRENT_USER\".Length), False)
         Start()
         Assert.Empty(Ctl(Of ComboBox)("comboBoxCGDemoFile").Items)
         Assert.False(Ctl(Of Panel)("panelTemplate").Enabled)

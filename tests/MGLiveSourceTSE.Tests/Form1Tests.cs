@@ -12,7 +12,7 @@ namespace MGLiveSourceTSE.Tests
     // 004 MGLiveSource TSE, driven through its real Form1 as Main creates it.
     public class Form1Tests : IDisposable
     {
-        const string c_sCGKey = "HKEY_CURRENT_USER\\Software\\AlnoDex\\MLCharGen";
+        static readonly string c_sCGKey = MLCHARGENLib.CoMLCharGenClass.s_arrKeys[1];
         Form1 m_form;
 
         public Form1Tests()

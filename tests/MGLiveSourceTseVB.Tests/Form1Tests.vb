@@ -7,7 +7,7 @@ Imports Microsoft.Win32
 Public Class Form1Tests
     Implements IDisposable
 
-    Const c_sCGKey As String = "HKEY_CURRENT_USER\Software\AlnoDex\MLCharGen"
+    Shared ReadOnly c_sCGKey As String = MLCHARGENLib.CoMLCharGenClass.s_arrKeys(1)
     Private m_form As Global.MGLiveSourceTseVB.MGLiveSourceTSE.Form1
 
     Public Sub New()
@@ -269,7 +269,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub MissingRegistryKeyOrTemplateFolder_LeavesCharacterGeneratorClosed()
-        Registry.CurrentUser.DeleteSubKeyTree("Software\AlnoDex\MLCharGen", False)
+        Registry.CurrentUser.DeleteSubKeyTree(c_sCGKey.Substring("HKEY_CURRENT_USER\".Length), False)
         Start()
         Assert.False(Ctl(Of Panel)("panelTemplate").Enabled)
         Assert.Empty(Ctl(Of ComboBox)("comboBoxCGDemoFile").Items)

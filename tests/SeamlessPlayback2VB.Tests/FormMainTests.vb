@@ -6,7 +6,7 @@ Imports SeamlessPlayback2.SeamlessPlayback2
 Public Class FormMainTests
     Implements IDisposable
 
-    Const c_sCGKey As String = "HKEY_CURRENT_USER\Software\MediaLooks\MLCharGen"
+    Shared ReadOnly c_sCGKey As String = MLCHARGENLib.CoMLCharGenClass.s_arrKeys(0)
     Private ReadOnly m_form As FormMain
 
     Public Sub New()
@@ -107,7 +107,7 @@ Public Class FormMainTests
 
     <Fact>
     Public Sub Start_WithoutCGRegistryKey_StartsWithDemoModeOff()
-        Registry.CurrentUser.DeleteSubKeyTree("Software\MediaLooks\MLCharGen", False)
+        Registry.CurrentUser.DeleteSubKeyTree(c_sCGKey.Substring("HKEY_CURRENT_USER\".Length), False)
         Using form As FormMain = Ui.Show(New FormMain())
             Assert.False(Ui.Find(Of CheckBox)(form, "checkBoxCGDemo").Checked)
             Assert.True(Ui.Find(Of Button)(form, "buttonCGConfig").Enabled)
