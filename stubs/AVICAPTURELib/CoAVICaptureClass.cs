@@ -38,16 +38,11 @@ namespace AVICAPTURELib
         string m_sVideoCodec = s_arrVideo[0];
         int m_nAudioCodec;
         int m_nAudioFormat;
-        object m_objSource;
-        string m_sName;
-        string m_sFileName;
-        bool m_bStarted;
-        readonly List<string> m_arrFiles = new List<string>();
-        readonly CaptureFile m_file;
+        readonly CaptureSession m_session;
 
         public CoAVICaptureClass()
         {
-            m_file = new CaptureFile(Header, true);
+            m_session = new CaptureSession(Header, true);
         }
 
         byte[] Header()
@@ -109,7 +104,7 @@ namespace AVICAPTURELib
 
         public void SetVideoCodec(string _bsName)
         {
-            if (m_bStarted)
+            if (m_session.Started)
                 throw new InvalidOperationException("Stop the capture first");
             if (Array.IndexOf(s_arrVideo, _bsName) < 0)
                 throw new ArgumentException("Unknown video codec: " + _bsName);
@@ -119,7 +114,7 @@ namespace AVICAPTURELib
         /// <summary>"" is uncompressed audio; the list entry "&lt;Uncompressed&gt;" is not a codec name.</summary>
         public void SetAudioCodec(string _bsName)
         {
-            if (m_bStarted)
+            if (m_session.Started)
                 throw new InvalidOperationException("Stop the capture first");
             int nCodec = _bsName == "" ? 0 : Array.IndexOf(s_arrAudio, _bsName);
             if (nCodec <= 0 && _bsName != "")
@@ -136,57 +131,23 @@ namespace AVICAPTURELib
             m_nAudioFormat = _nIndex;
         }
 
-        public void SetFileName(string _bsFileName, int _nFlags)
-        {
-            if (string.IsNullOrEmpty(_bsFileName))
-                throw new ArgumentException("No file name", "_bsFileName");
-            m_sFileName = _bsFileName;
-        }
+        public void SetFileName(string _bsFileName, int _nFlags) { m_session.SetFileName(_bsFileName); }
 
         // ---- run state ----
 
-        public void Init(object _pSource, string _bsName)
-        {
-            if (_pSource == null)
-                throw new ArgumentNullException("_pSource");
-            m_objSource = _pSource;
-            m_sName = _bsName;
-        }
+        public void Init(object _pSource, string _bsName) { m_session.Init(_pSource, _bsName); }
 
-        public void Start(int _nFlags)
-        {
-            if (m_objSource == null)
-                throw new InvalidOperationException("Capture is not initialized");
-            if (m_sFileName == null)
-                throw new InvalidOperationException("No file name set");
-            if (m_bStarted)
-                return;
-            m_file.Start(m_sFileName);
-            m_arrFiles.Add(m_sFileName);
-            m_bStarted = true;
-        }
+        public void Start(int _nFlags) { m_session.Start(); }
 
         public void SwitchToNext(string _bsNextFile, ref MG_CAPTURE_STAT _pStat)
         {
-            if (!m_bStarted)
-                throw new InvalidOperationException("Capture is not started");
             _pStat = new MG_CAPTURE_STAT();
-            _pStat.bsFileName = m_file.Switch(_bsNextFile, out _pStat.dblDuration, out _pStat.llFileSize);
-            m_arrFiles.Add(m_file.Path);
+            _pStat.bsFileName = m_session.Switch(_bsNextFile, out _pStat.dblDuration, out _pStat.llFileSize);
         }
 
-        public void Stop()
-        {
-            m_file.Stop();
-            m_bStarted = false;
-        }
+        public void Stop() { m_session.Stop(); }
 
-        public void Close()
-        {
-            Stop();
-            m_objSource = null;
-            m_sFileName = null;
-        }
+        public void Close() { m_session.Close(); }
 
         // ---- what the object was told, read back ----
 
@@ -194,9 +155,9 @@ namespace AVICAPTURELib
         /// <summary>The audio codec set: "" for uncompressed.</summary>
         public string AudioCodec { get { return m_nAudioCodec == 0 ? "" : s_arrAudio[m_nAudioCodec]; } }
         public int AudioFormat { get { return m_nAudioFormat; } }
-        public object Source { get { return m_objSource; } }
-        public string Name { get { return m_sName; } }
-        public bool IsStarted { get { return m_bStarted; } }
-        public string[] Files { get { return m_arrFiles.ToArray(); } }
+        public object Source { get { return m_session.Source; } }
+        public string Name { get { return m_session.Name; } }
+        public bool IsStarted { get { return m_session.Started; } }
+        public string[] Files { get { return m_session.Files.ToArray(); } }
     }
 }

@@ -39,16 +39,11 @@ namespace DVCAPTURELib
     public partial class CoDVFileCaptureClass
     {
         eDVEncodeType m_eEncodeType = eDVEncodeType.DVCAPTURELib_DV_ENCODE_TYPE_MS_DVSD;
-        object m_objSource;
-        string m_sName;
-        string m_sFileName;
-        bool m_bStarted;
-        readonly List<string> m_arrFiles = new List<string>();
-        readonly CaptureFile m_file;
+        readonly CaptureSession m_session;
 
         public CoDVFileCaptureClass()
         {
-            m_file = new CaptureFile(Header, true);
+            m_session = new CaptureSession(Header, true);
         }
 
         byte[] Header()
@@ -60,65 +55,31 @@ namespace DVCAPTURELib
         {
             if (!Enum.IsDefined(typeof(eDVEncodeType), _eType))
                 throw new ArgumentOutOfRangeException("_eType");
-            if (m_bStarted)
+            if (m_session.Started)
                 throw new InvalidOperationException("Stop the capture first");
             m_eEncodeType = _eType;
         }
 
-        public void SetFileName(string _bsFileName, int _nFlags)
-        {
-            if (string.IsNullOrEmpty(_bsFileName))
-                throw new ArgumentException("No file name", "_bsFileName");
-            m_sFileName = _bsFileName;
-        }
+        public void SetFileName(string _bsFileName, int _nFlags) { m_session.SetFileName(_bsFileName); }
 
-        public void Init(object _pSource, string _bsName)
-        {
-            if (_pSource == null)
-                throw new ArgumentNullException("_pSource");
-            m_objSource = _pSource;
-            m_sName = _bsName;
-        }
+        public void Init(object _pSource, string _bsName) { m_session.Init(_pSource, _bsName); }
 
-        public void Start(int _nFlags)
-        {
-            if (m_objSource == null)
-                throw new InvalidOperationException("Capture is not initialized");
-            if (m_sFileName == null)
-                throw new InvalidOperationException("No file name set");
-            if (m_bStarted)
-                return;
-            m_file.Start(m_sFileName);
-            m_arrFiles.Add(m_sFileName);
-            m_bStarted = true;
-        }
+        public void Start(int _nFlags) { m_session.Start(); }
 
         public void SwitchToNext(string _bsNextFile, ref MG_CAPTURE_STAT _pStat)
         {
-            if (!m_bStarted)
-                throw new InvalidOperationException("Capture is not started");
             _pStat = new MG_CAPTURE_STAT();
-            _pStat.bsFileName = m_file.Switch(_bsNextFile, out _pStat.dblDuration, out _pStat.llFileSize);
-            m_arrFiles.Add(m_file.Path);
+            _pStat.bsFileName = m_session.Switch(_bsNextFile, out _pStat.dblDuration, out _pStat.llFileSize);
         }
 
-        public void Stop()
-        {
-            m_file.Stop();
-            m_bStarted = false;
-        }
+        public void Stop() { m_session.Stop(); }
 
-        public void Close()
-        {
-            Stop();
-            m_objSource = null;
-            m_sFileName = null;
-        }
+        public void Close() { m_session.Close(); }
 
         public eDVEncodeType EncodeType { get { return m_eEncodeType; } }
-        public object Source { get { return m_objSource; } }
-        public string Name { get { return m_sName; } }
-        public bool IsStarted { get { return m_bStarted; } }
-        public string[] Files { get { return m_arrFiles.ToArray(); } }
+        public object Source { get { return m_session.Source; } }
+        public string Name { get { return m_session.Name; } }
+        public bool IsStarted { get { return m_session.Started; } }
+        public string[] Files { get { return m_session.Files.ToArray(); } }
     }
 }

@@ -2,7 +2,9 @@
 // into each of the three): the file a capture object writes while started. Nothing is encoded: the file
 // gets a short header of its container kind naming the settings, then one small block of bytes per
 // 200 ms while the capture runs; SwitchToNext ends the file and goes on in the next one.
+// CaptureSession is the run state that the AVI and DV file captures share.
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Text;
 using System.Threading;
@@ -126,6 +128,74 @@ namespace StubSupport
             Buffer.BlockCopy(arrMagic, 0, arrAll, 0, arrMagic.Length);
             Buffer.BlockCopy(arrText, 0, arrAll, arrMagic.Length, arrText.Length);
             return arrAll;
+        }
+    }
+
+    /// <summary>Source, file name and the files written of a file capture: Init, SetFileName, Start,
+    /// Switch, Stop and Close with the checks the AVI and DV captures share.</summary>
+    internal class CaptureSession
+    {
+        readonly CaptureFile m_file;
+        public object Source;
+        public string Name;
+        public string FileName;
+        public bool Started;
+        public readonly List<string> Files = new List<string>();
+
+        public CaptureSession(Func<byte[]> fnHeader, bool bRiff)
+        {
+            m_file = new CaptureFile(fnHeader, bRiff);
+        }
+
+        public void SetFileName(string _bsFileName)
+        {
+            if (string.IsNullOrEmpty(_bsFileName))
+                throw new ArgumentException("No file name", "_bsFileName");
+            FileName = _bsFileName;
+        }
+
+        public void Init(object _pSource, string _bsName)
+        {
+            if (_pSource == null)
+                throw new ArgumentNullException("_pSource");
+            Source = _pSource;
+            Name = _bsName;
+        }
+
+        public void Start()
+        {
+            if (Source == null)
+                throw new InvalidOperationException("Capture is not initialized");
+            if (FileName == null)
+                throw new InvalidOperationException("No file name set");
+            if (Started)
+                return;
+            m_file.Start(FileName);
+            Files.Add(FileName);
+            Started = true;
+        }
+
+        /// <summary>Ends the current file and goes on in the next; gives the name of the file ended.</summary>
+        public string Switch(string _bsNextFile, out double dblDuration, out long llSize)
+        {
+            if (!Started)
+                throw new InvalidOperationException("Capture is not started");
+            string sDone = m_file.Switch(_bsNextFile, out dblDuration, out llSize);
+            Files.Add(m_file.Path);
+            return sDone;
+        }
+
+        public void Stop()
+        {
+            m_file.Stop();
+            Started = false;
+        }
+
+        public void Close()
+        {
+            Stop();
+            Source = null;
+            FileName = null;
         }
     }
 }
