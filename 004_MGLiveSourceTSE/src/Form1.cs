@@ -1847,7 +1847,7 @@ namespace MGLiveSourceTSE
 			}
 			catch(Exception ex)
 			{
-				MessageBox.Show("Error select '" + comboVidDevice.SelectedItem.ToString() + "' video device:\n" + ex.ToString(), "MGLiveSource TSE Demo");
+				MessageBox.Show("Error select '" + comboVidDevice.Text + "' video device:\n" + ex.ToString(), "MGLiveSource TSE Demo");
 				return;
 			}
 

@@ -388,7 +388,7 @@ Public Class Form1
                 m_objMGLiveSource.SetLine(comboInput.SelectedIndex, MGLIVESOURCELib.eMGDeviceType.eMGDeviceType_VFW)
             End If
         Catch ex As Exception
-            MessageBox.Show("Error select '" & comboVidDevice.SelectedItem.ToString & "' video device:" _
+            MessageBox.Show("Error select '" & comboVidDevice.Text & "' video device:" _
                 & ControlChars.Lf & ex.ToString, _
                 "MGLiveSource TSE Demo")
             Return

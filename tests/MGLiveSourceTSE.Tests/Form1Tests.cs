@@ -246,7 +246,7 @@ namespace MGLiveSourceTSE.Tests
         }
 
         [Fact]
-        public void NoVideoDevice_IsReportedAtStart()
+        public void NoVideoDevice_IsReportedAtStartAndAtInit()
         {
             Ui.Hardware("audio|Line In (Audio Capture)|Line");
             Start();
@@ -254,6 +254,9 @@ namespace MGLiveSourceTSE.Tests
             Assert.Empty(Control<ComboBox>("comboVidDevice").Items);
             Assert.False(Control<ComboBox>("comboInput").Enabled);
             Assert.Equal(new[] { "Line In (Audio Capture)" }, Ui.Texts(Control<ComboBox>("comboAudDevice").Items));
+            Control<Button>("buttonInit").PerformClick();
+            Assert.StartsWith("Error select '' video device", Ui.LastMessage);
+            Assert.False(Live.IsInit);
         }
 
         [Fact]

@@ -247,13 +247,16 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub NoVideoDevice_IsReportedAtStart()
+    Public Sub NoVideoDevice_IsReportedAtStartAndAtInit()
         Ui.Hardware("audio|Line In (Audio Capture)|Line")
         Start()
         Assert.Contains("No video capture device available", Ui.Messages)
         Assert.Empty(Ctl(Of ComboBox)("comboVidDevice").Items)
         Assert.False(Ctl(Of ComboBox)("comboInput").Enabled)
         Assert.Equal(New String() {"Line In (Audio Capture)"}, Ui.Texts(Ctl(Of ComboBox)("comboAudDevice").Items))
+        Click("buttonInit")
+        Assert.StartsWith("Error select '' video device", Ui.LastMessage)
+        Assert.False(Live.IsInit)
     End Sub
 
     <Fact>
