@@ -16,7 +16,6 @@ namespace TestKit
     {
         public static readonly List<string> Messages = new List<string>();
         static readonly Queue<string> m_queueFiles = new Queue<string>();
-        static readonly Queue<DialogResult> m_queueAnswers = new Queue<DialogResult>();
         [ThreadStatic]
         static Timer m_timer;
 
@@ -25,7 +24,6 @@ namespace TestKit
         {
             Messages.Clear();
             m_queueFiles.Clear();
-            m_queueAnswers.Clear();
             if (m_timer == null)
             {
                 m_timer = new Timer();
@@ -46,9 +44,6 @@ namespace TestKit
 
         /// <summary>The path that the next file dialog is given, as if typed and confirmed.</summary>
         public static void AnswerFile(string sPath) { m_queueFiles.Enqueue(sPath); }
-
-        /// <summary>The button that the next message box with several buttons is closed with.</summary>
-        public static void AnswerMessage(DialogResult eResult) { m_queueAnswers.Enqueue(eResult); }
 
         public static void Pump(int nMilliseconds)
         {
@@ -118,7 +113,7 @@ namespace TestKit
                 {
                     FieldInfo fi = form.GetType().GetField("msgbox_text", BindingFlags.Instance | BindingFlags.NonPublic);
                     Messages.Add((string)fi.GetValue(form));
-                    form.DialogResult = m_queueAnswers.Count > 0 ? m_queueAnswers.Dequeue() : DialogResult.OK;
+                    form.DialogResult = DialogResult.OK;
                     form.Close();
                 }
                 else if (form.Modal && form.Visible && HasFileLabel(form))
