@@ -383,7 +383,7 @@ namespace SeamlessPlayback2
 			}
 			catch(Exception ex) 
 			{
-				MessageBox.Show(this, "Error add '" + this.comboBoxMGSink.SelectedItem.ToString() + 
+				MessageBox.Show(this, "Error add '" + this.comboBoxMGSink.Text + 
 					"' MG Sink:\n\n" + ex.ToString(), "MediaLooks MG Playout Demo");
 			}
         }

@@ -16,6 +16,7 @@ Public Class FormFormat
         Me.numericRate.Value = New Decimal(m_vidProps.dblRate)
 
         ' Add FCC's to drop down list
+        Me.comboFCC.Items.Clear()
         Me.comboFCC.Items.Add(m_vidProps.fccType)
         ' The entry added just above is the current type, so index 0 selects it, even if it
         ' repeats below.

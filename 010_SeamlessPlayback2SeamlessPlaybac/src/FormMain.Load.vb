@@ -23,7 +23,7 @@ Partial Public Class FormMain
             AddHandler m_objPlayout.OnPlaylistTag, AddressOf m_objPlayout_OnPlaylistTag
             AddHandler m_objPlayout.OnCreateObject, AddressOf m_objPlayout_OnCreateObject
             AddHandler m_objPlayout.OnDestroyObject, AddressOf m_objPlayout_OnDestroyObject
-            m_objPlayout.Init(New Object(), "Playout VB")
+            m_objPlayout.Init(New Object(), "Playout C#")
             m_objPlayout.SetOutputWindow(0, panelPreview.Handle.ToInt32(), panelPreview.Handle.ToInt32())
             m_objPlayout.SetBackground("bars")
             m_objPlayout.Start(0)

@@ -107,6 +107,7 @@ namespace MGCAPTURELib
 
         bool IsRecording { get { return m_eState == eMGState.MGS_Running || m_eState == eMGState.MGS_Paused; } }
 
+        /// <summary>Switch the object's own preview; what is recorded keeps its codecs.</summary>
         public void EnableVideo(int _nIndex, int _bEnable) { m_bVideo = _bEnable; }
         public void EnableAudio(int _nIndex, int _bEnable) { m_bAudio = _bEnable; }
 
@@ -370,8 +371,8 @@ namespace MGCAPTURELib
             {
                 "capture of " + m_sName,
                 "format=" + m_format.m_sName + " " + Join(m_mapMux),
-                "video=" + (m_bVideo != 0 ? m_videoCodec.m_sName + " " + Join(m_mapVideo) : "off"),
-                "audio=" + (m_bAudio != 0 ? m_audioCodec.m_sName + " " + Join(m_mapAudio) : "off"),
+                "video=" + m_videoCodec.m_sName + " " + Join(m_mapVideo),
+                "audio=" + m_audioCodec.m_sName + " " + Join(m_mapAudio),
                 "started=" + DateTime.Now.ToString("s"),
             });
             m_sCurrentFile = _sPath;

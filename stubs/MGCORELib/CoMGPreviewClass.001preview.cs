@@ -1,8 +1,9 @@
 // Stand-in for the SDK's MGCORELib library: the preview calls of 001's second preview window (FormPreview):
 // initial props, original times, buffers, deinterlace mode, cropping and the OnEvent timecode event.
-// Nothing is rendered: the preview reports a 720x576, 25 fps stereo output; while started its time runs
-// on the clock, and every 200 ms it raises MGPREV_EVENT_TIMECODE through the creator's
-// SynchronizationContext (Post) once a handler is joined.
+// Nothing is rendered: the preview reports the output format and position of the playout it was Init-ed
+// with (another source: a 720x576, 25 fps stereo output whose time runs on the clock while started);
+// every 200 ms it raises MGPREV_EVENT_TIMECODE through the creator's SynchronizationContext (Post) once
+// a handler is joined.
 using System;
 using System.Diagnostics;
 using System.Threading;
@@ -110,12 +111,24 @@ namespace MGCORELib
             }
         }
 
-        /// <summary>Seconds and frame number (25 fps) of what the preview shows.</summary>
+        /// <summary>Seconds and frame number of what the preview shows: the playout's position, else its own clock.</summary>
         public void GetVideoOriginalTimes(int _nIndex, out double _dblSec, out int _nFrame)
         {
             RunClock();
             _dblSec = m_watchTime.Elapsed.TotalSeconds;
-            _nFrame = (int)(_dblSec * 25);
+            double dblRate = 25;
+            MGPLAYOUTLib.CoMGPlayoutClass playout = m_objSource as MGPLAYOUTLib.CoMGPlayoutClass;
+            if (playout != null)
+            {
+                long lPos;
+                MGPLAYOUTLib.MG_VID_PROPS vidOut;
+                MGPLAYOUTLib.MG_AUD_PROPS audOut;
+                playout.GetCurrentPosition(out lPos);
+                playout.GetOutputProps(out vidOut, out audOut);
+                _dblSec = (double)lPos / MGPLAYOUTLib.CoMGPlayoutClass.ONESEC;
+                dblRate = vidOut.dblRate > 0 ? vidOut.dblRate : dblRate;
+            }
+            _nFrame = (int)(_dblSec * dblRate);
         }
 
         /// <summary>The output format of the preview and its video format after options; refused before Init.</summary>
@@ -132,6 +145,19 @@ namespace MGCORELib
             _audProps.nChannels = 2;
             _audProps.nSamplesPerSec = 48000;
             _audProps.nBitsPerSample = 16;
+            MGPLAYOUTLib.CoMGPlayoutClass playout = m_objSource as MGPLAYOUTLib.CoMGPlayoutClass;
+            if (playout == null)
+                return;
+            MGPLAYOUTLib.MG_VID_PROPS vidOut;
+            MGPLAYOUTLib.MG_AUD_PROPS audOut;
+            playout.GetOutputProps(out vidOut, out audOut);
+            _vidProps.nWidth = vidOut.nWidth;
+            _vidProps.nHeight = vidOut.nHeight;
+            _vidProps.dblRate = vidOut.dblRate;
+            _vidPropsOpt = _vidProps;
+            _audProps.nChannels = audOut.nChannels;
+            _audProps.nSamplesPerSec = audOut.nSamplesPerSec;
+            _audProps.nBitsPerSample = audOut.nBitsPerSample;
         }
 
         /// <summary>Buffers of the muxer and the source: a few frames and 200 ms of audio while started.</summary>

@@ -95,10 +95,9 @@ namespace MGDECKLINKLib
             m_bRunning = true;
         }
 
+        /// <summary>Lets go of the source; a sink with nothing open stays as it is.</summary>
         public void Close()
         {
-            if (m_objSource == null)
-                throw new InvalidOperationException("Sink not initialized");
             m_objSource = null;
             m_bRunning = false;
         }

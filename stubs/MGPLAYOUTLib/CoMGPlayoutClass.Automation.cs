@@ -169,10 +169,11 @@ namespace MGPLAYOUTLib
             }
         }
 
-        /// <summary>An event at a date and time, kept in time order; a date that does not exist or no type is refused.</summary>
+        /// <summary>An event at a date and time, or at a time of day (no date), kept in time order; a date that
+        /// does not exist or no type is refused.</summary>
         public void ScheduleAdd(ref MG_DATETIME _time, int _nRepeat, double _dblInterval, string _sType, string _sParam)
         {
-            DateTime dt = new DateTime(_time.nYear, _time.nMonth, _time.nDay, _time.nHour, _time.nMinute, _time.nSecond);
+            DateTime dt = ToDateTime(_time);
             if (_nRepeat < 0 || _dblInterval < 0 || string.IsNullOrEmpty(_sType))
                 throw new ArgumentException("Bad schedule item");
             CBreak b = new CBreak();
@@ -188,7 +189,13 @@ namespace MGPLAYOUTLib
             }
         }
 
-        static DateTime ToDateTime(MG_DATETIME t) { return new DateTime(t.nYear, t.nMonth, t.nDay, t.nHour, t.nMinute, t.nSecond); }
+        /// <summary>Year, month and day all 0: a time of day, placed before the dated items.</summary>
+        static DateTime ToDateTime(MG_DATETIME t)
+        {
+            if (t.nYear == 0 && t.nMonth == 0 && t.nDay == 0)
+                return new DateTime(1, 1, 1, t.nHour, t.nMinute, t.nSecond);
+            return new DateTime(t.nYear, t.nMonth, t.nDay, t.nHour, t.nMinute, t.nSecond);
+        }
 
         /// <summary>Removes one item, or the whole schedule with -1.</summary>
         public void ScheduleRemove(int _nItem)

@@ -143,7 +143,7 @@ namespace MGPLAYOUTLib
         #endregion
 
         #region Playlist
-        /// <summary>Adds a file, tag or mlbridge:// sink at the end; _nID is its index in the list.</summary>
+        /// <summary>Adds a file, tag, mlbridge:// sink or other network address at the end; _nID is its index in the list.</summary>
         public void AddFile(string _sPath, out int _nID)
         {
             lock (m_csLock)
@@ -173,10 +173,10 @@ namespace MGPLAYOUTLib
             entry.m_sPath = _sPath;
             if (_sPath.StartsWith("<") && _sPath.EndsWith(">"))
                 entry.m_bTag = true;
-            else if (_sPath.StartsWith("mlbridge://", StringComparison.OrdinalIgnoreCase))
+            else if (_sPath.Contains("://"))
             {
                 string sName = _sPath.Substring("mlbridge://".Length);
-                if (!StubObjects.List().Exists(o => o.Name == sName))
+                if (_sPath.StartsWith("mlbridge://", StringComparison.OrdinalIgnoreCase) && !StubObjects.List().Exists(o => o.Name == sName))
                     throw new FileNotFoundException("No such MG sink", _sPath);
                 entry.m_vidProps = m_vidProps;
                 entry.m_audProps = m_audProps;
@@ -188,21 +188,28 @@ namespace MGPLAYOUTLib
             return entry;
         }
 
-        /// <summary>Duration and formats of a media file (the video part of "video|audio").</summary>
+        /// <summary>Duration and formats of a media file: video from the first part of "video|audio", audio from the second.</summary>
         static void ReadMedia(CPlaylistEntry entry, string _sPath)
         {
-            string sVideo = _sPath.Split('|')[0];
-            if (!File.Exists(sVideo))
-                throw new FileNotFoundException("File not found", sVideo);
+            string[] arrParts = _sPath.Split('|');
+            string sVideo = arrParts[0];
+            string sAudio = arrParts.Length > 1 ? arrParts[1] : sVideo;
+            foreach (string sPart in new[] { sVideo, sAudio })
+                if (!File.Exists(sPart))
+                    throw new FileNotFoundException("File not found", sPart);
             using (TagLib.File file = TagLib.File.Create(sVideo))
             {
                 entry.m_dblDuration = file.Properties.Duration.TotalSeconds;
                 entry.m_vidProps.nWidth = file.Properties.VideoWidth;
                 entry.m_vidProps.nHeight = file.Properties.VideoHeight;
                 entry.m_vidProps.dblRate = 25;
+                entry.m_vidProps.eKeepAspect = eMGKeepAspect.eMGKeepAspectAuto;
                 foreach (TagLib.ICodec codec in file.Properties.Codecs)
                     if (codec is TagLib.Mpeg.VideoHeader)
                         entry.m_vidProps.dblRate = ((TagLib.Mpeg.VideoHeader)codec).VideoFrameRate;
+            }
+            using (TagLib.File file = TagLib.File.Create(sAudio))
+            {
                 entry.m_audProps.nChannels = file.Properties.AudioChannels;
                 entry.m_audProps.nSamplesPerSec = file.Properties.AudioSampleRate;
                 entry.m_audProps.nBitsPerSample = file.Properties.BitsPerSample > 0 ? file.Properties.BitsPerSample : 16;
@@ -461,14 +468,14 @@ namespace MGPLAYOUTLib
             {
                 Advance();
                 double dbl = m_nTarget < 0 ? ListPosition() : (Target == m_played ? m_dblFilePos : Target.Start);
-                _lPos = (long)(dbl * ONESEC);
+                _lPos = (long)Math.Round(dbl * ONESEC);
             }
         }
 
         public void GetDuration(out long _lDuration)
         {
             lock (m_csLock)
-                _lDuration = (long)((m_nTarget < 0 ? ListLength() : Target.m_dblDuration) * ONESEC);
+                _lDuration = (long)Math.Round((m_nTarget < 0 ? ListLength() : Target.m_dblDuration) * ONESEC);
         }
 
         /// <summary>Seeks the target: the list (finding the file at that time) or the target file.</summary>
@@ -513,10 +520,10 @@ namespace MGPLAYOUTLib
             m_watch.Restart();
             m_dblFramesDrawn += dblElapsed * (m_vidProps.dblRate > 0 ? m_vidProps.dblRate : 25);
             m_dblFilePos += dblElapsed;
-            while (m_played != null && m_dblFilePos >= m_played.End && !m_played.m_sPath.StartsWith("mlbridge://"))
+            while (m_played != null && m_dblFilePos >= m_played.End && !m_played.m_sPath.Contains("://"))
             {
                 double dblOver = m_dblFilePos - m_played.End;
-                int nNext = m_arrList.IndexOf(m_played) + 1;
+                int nDone = m_arrList.IndexOf(m_played), nNext = nDone + 1;
                 if (nNext >= m_arrList.Count)
                 {
                     Raise(() => { if (OnEvent != null) OnEvent(1, 0, 0, (int)eMGItemType.kMGItemList); });
@@ -529,7 +536,7 @@ namespace MGPLAYOUTLib
                     }
                     nNext = 0;
                 }
-                Raise(() => { if (OnEvent != null) OnEvent(1, 0, 0, nNext - 1); });
+                Raise(() => { if (OnEvent != null) OnEvent(1, 0, 0, nDone); });
                 Open(m_arrList[nNext], -1);
                 m_dblFilePos += dblOver;
             }
@@ -595,7 +602,10 @@ namespace MGPLAYOUTLib
                 _vidProps = m_vidProps;
                 _audProps = m_audProps;
                 if (m_vidProps.nWidth == 0 && m_arrList.Exists(e => e.m_vidProps.nWidth > 0))
+                {
                     _vidProps = m_arrList.Find(e => e.m_vidProps.nWidth > 0).m_vidProps;
+                    _vidProps.fccType = m_vidProps.fccType;
+                }
             }
         }
 

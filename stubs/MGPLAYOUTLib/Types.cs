@@ -44,9 +44,9 @@ namespace MGPLAYOUTLib
         eMGInterlace3of5OddFrame = 22,
         mgIntNONE = 0,
         eMGInterlaceProgressive = 0,
-        mgIntODD = 1,
+        mgIntODD = 2,
         eMGInterlaceTFF = 1,
-        mgIntEVEN = 2,
+        mgIntEVEN = 1,
         eMGInterlaceBFF = 2,
         eMGInterlaceIgnore = 32,
     }

@@ -206,10 +206,11 @@ namespace MGCapture.Tests
         public void Record_WritesFileShowsTime_PauseSwitchStop()
         {
             Connect();
+            Pick("comboBoxCapVideo", "MPEG-1 Video");
             string sFile = Path.Combine(m_sDir, "take.mpg");
             Ui.AnswerFile(sFile);
             Control<Button>("buttonStart").PerformClick();
-            Assert.True(File.Exists(sFile));
+            Assert.Contains("video=MPEG-1 Video bitrate=1150000 gop=15", File.ReadAllText(sFile));
             Assert.Equal(MGCAPTURELib.eMGState.MGS_Running, CaptureState());
             Label status = Control<Label>("labelCapture");
             Assert.True(status.Visible);

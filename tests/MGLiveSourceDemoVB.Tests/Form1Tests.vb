@@ -77,28 +77,38 @@ Public Class Form1Tests
         Assert.Equal(1, Live.CurrentLine(eMGDeviceType.mgVideoCaptureDevice))
 
         ' "<Custom Format>" chosen by the user opens FormFormat with the current format; OK sets it.
+        ' Opened again, it lists the colour formats once, the one now set first.
         Dim fmt As ComboBox = Ctl(Of ComboBox)("comboFormatVid")
         Assert.Equal("<Custom Format>", fmt.Items(fmt.Items.Count - 1))
+        Dim arrSeen As New List(Of Object)
         Dim timer As New Timer()
         timer.Interval = 50
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms
                                        If TypeOf f Is MGLiveSourceDemo.FormFormat AndAlso f.Visible Then
                                            timer.Stop()
-                                           Assert.Equal(720D, Ui.Find(Of NumericUpDown)(f, "numericWidth").Value)
+                                           Dim fcc As ComboBox = Ui.Find(Of ComboBox)(f, "comboFCC")
+                                           arrSeen.Add(fcc.Items.Count)
+                                           arrSeen.Add(fcc.SelectedItem)
+                                           Assert.Equal(If(arrSeen.Count = 2, 720D, 640D), Ui.Find(Of NumericUpDown)(f, "numericWidth").Value)
                                            Ui.Find(Of NumericUpDown)(f, "numericWidth").Value = 640
                                            Ui.Find(Of NumericUpDown)(f, "numericHeigh").Value = 360
+                                           fcc.SelectedItem = eMGFCC.MGFCC_RGB24
                                            Ui.Find(Of Button)(f, "buttonOk").PerformClick()
                                            Exit For
                                        End If
                                    Next
                                End Sub
-        timer.Start()
-        m_form.Activate()
-        fmt.Focus()
-        fmt.SelectedIndex = fmt.Items.Count - 1
+        For nOpen As Integer = 1 To 2
+            m_form.Activate()
+            fmt.Focus()
+            fmt.SelectedIndex = 0
+            timer.Start()
+            fmt.SelectedIndex = fmt.Items.Count - 1
+        Next
         timer.Dispose()
         Assert.Empty(Ui.Messages)
+        Assert.Equal(New Object() {10, 10, eMGFCC.MGFCC_RGB24}, New Object() {arrSeen(0), arrSeen(2), arrSeen(3)})
         Assert.Equal(-1, Live.CurrentFormat(eMGDeviceType.mgVideoCaptureDevice))
         Assert.Equal(640, Live.CurrentVideoProps.nWidth)
 

@@ -122,6 +122,12 @@ namespace SeamlessPlayback2.Tests
             Assert.Equal(new[] { "clip2.avi", "00:00:00:00", "10:00:00:00", "00:00:02:01", "00:00:03:00" }, Cells(1, 0, 5));
             Assert.Equal("mlbridge://Studio", Rows[2].SubItems[6].Text);
             Assert.Equal("<break>", Rows[3].SubItems[6].Text);
+            // Separate audio: the row shows the audio file's format.
+            C<CheckBox>("checkBoxSepAV").Checked = true;
+            Ui.AnswerFile(Ui.DataFile("clip1.mpg"));
+            Ui.AnswerFile(Ui.DataFile("clip2.avi"));
+            Click("btAdd");
+            Assert.Equal("64x48@25.00p, 8.00 KHz 2 Ch 16 Bit", Rows[4].SubItems[5].Text);
             Assert.Empty(Ui.Messages);
         }
 
@@ -237,6 +243,12 @@ namespace SeamlessPlayback2.Tests
             Assert.Equal(eMGInterlace.kMGUpperFieldFirst, vid.eInterlace);
             Assert.Equal(eMGFCC.kMGFOURCC_ARGB32, vid.fccType);
             Assert.Equal(6, aud.nChannels);
+            // Auto takes the first file's format and keeps the key's colour format.
+            AddClips("clip1.mpg");
+            res.SelectedIndex = res.FindStringExact("Auto (as in first file)");
+            Playout.GetOutputProps(out vid, out aud);
+            Assert.Equal(new[] { 64, 48 }, new[] { vid.nWidth, vid.nHeight });
+            Assert.Equal(eMGFCC.kMGFOURCC_ARGB32, vid.fccType);
             Assert.Empty(Ui.Messages);
         }
 
@@ -413,11 +425,15 @@ namespace SeamlessPlayback2.Tests
         }
 
         [Fact]
-        public void Add_MissingFile_RefusedWithMessage()
+        public void Add_MissingFileOrSink_RefusedWithMessage()
         {
             Drop("/nonexistent/missing.mpg");
             Assert.True(Ui.Until(() => Ui.Messages.Count > 0));
             Assert.StartsWith("It seems we cannot find a way to play back '/nonexistent/missing.mpg'", Ui.LastMessage);
+            C<ComboBox>("comboBoxMGSink").Text = "mlbridge://Nobody";
+            Click("buttonAddSink");
+            Assert.True(Ui.Until(() => Ui.Messages.Count > 1));
+            Assert.StartsWith("Error add 'mlbridge://Nobody' MG Sink", Ui.LastMessage);
             Assert.Empty(Rows);
         }
 

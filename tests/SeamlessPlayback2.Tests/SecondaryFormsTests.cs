@@ -129,9 +129,10 @@ namespace SeamlessPlayback2.Tests
                 C<CheckBox>(dlg, "checkBoxCrop").Checked = true;
                 C<NumericUpDown>(dlg, "numericBT").Value = 2;
                 C<CheckBox>(dlg, "checkBoxBorders").Checked = true;
+                // A file never trimmed keeps its aspect on Auto while interlace and ratio are overridden.
+                Assert.Equal(eMGKeepAspect.eMGKeepAspectAuto, C<ComboBox>(dlg, "comboBoxMaintainAR").SelectedItem);
                 C<ComboBox>(dlg, "comboBoxInterlace").SelectedItem = eMGInterlace.eMGInterlaceOdd;
                 C<ComboBox>(dlg, "comboBoxAR").SelectedIndex = 2;
-                C<ComboBox>(dlg, "comboBoxMaintainAR").SelectedItem = eMGKeepAspect.eMGKeepAspectCenter;
                 Click(dlg, "buttonApply");
             });
             Assert.True(preview.IsClosed);
@@ -142,7 +143,7 @@ namespace SeamlessPlayback2.Tests
             Assert.Equal(new[] { 4, 2 }, new[] { s.m_rcCrop.left, s.m_rcBorders.top });
             Assert.Equal(eMGInterlace.eMGInterlaceOdd, entry.VidPropsCur.eInterlace);
             Assert.Equal(new[] { 16, 9 }, new[] { entry.VidPropsCur.nAspectX, entry.VidPropsCur.nAspectY });
-            Assert.Equal(eMGKeepAspect.eMGKeepAspectCenter, entry.VidPropsCur.eKeepAspect);
+            Assert.Equal(eMGKeepAspect.eMGKeepAspectAuto, entry.VidPropsCur.eKeepAspect);
 
             Modal(dlg, menu.PerformClick, delegate
             {
@@ -212,6 +213,12 @@ namespace SeamlessPlayback2.Tests
         [Fact]
         public void SecondPreview_ListsDevicesStartsOnPlayoutAndTakesItsOptions()
         {
+            ComboBox res = C<ComboBox>(m_form, "comboRes");
+            res.SelectedIndex = res.FindStringExact("1280x720 HD720 29.97p");
+            AddClip("clip1.mpg");
+            Click(m_form, "btPlay");
+            Ui.Pump(300);
+            Click(m_form, "btPause");
             Click(m_form, "buttonSecondPreview");
             Ui.Pump(100);
             FormPreview dlg = Application.OpenForms.OfType<FormPreview>().Single();
@@ -221,6 +228,8 @@ namespace SeamlessPlayback2.Tests
             Assert.True(preview.IsStarted);
             Assert.Same(Playout, preview.Source);
             Assert.Equal(C<Panel>(dlg, "panelPreview").Handle.ToInt32(), preview.Window);
+            MGCORELib.MG_VID_PROPS vid = Ui.Field<MGCORELib.MG_VID_PROPS>(dlg, "m_vidProps");
+            Assert.Equal(new[] { 1280.0, 720.0, 29.97 }, new[] { vid.nWidth, vid.nHeight, vid.dblRate });
 
             C<CheckBox>(dlg, "checkKeepAspect").Checked = !C<CheckBox>(dlg, "checkKeepAspect").Checked;
             Assert.Equal(C<CheckBox>(dlg, "checkKeepAspect").Checked, preview.KeepsAspect);
@@ -239,8 +248,14 @@ namespace SeamlessPlayback2.Tests
             C<NumericUpDown>(dlg, "numericT").Value = 8;
             C<CheckBox>(dlg, "checkBoxCrop").Checked = true;
             Assert.Equal(8, preview.Cropping.top);
-            Assert.True(Ui.Until(() => C<Label>(dlg, "labelVidQ").Text.StartsWith("  Rate: 25.00")
-                && C<Label>(dlg, "labelPosOrg").Text.StartsWith("Original Pos: 00:00:0")));
+            // The original position is the paused playout's, in its frames.
+            long lPos;
+            Playout.GetCurrentPosition(out lPos);
+            double dblPos = lPos / 1e7;
+            string sPos = string.Format("Original Pos: 00:00:00:{0:00}", Math.Round(dblPos * 29.97));
+            Assert.True(Ui.Until(() => C<Label>(dlg, "labelVidQ").Text.StartsWith("  Rate: 25.00") && C<Label>(dlg, "labelPosOrg").Text == sPos));
+            Ui.Pump(500);
+            Assert.Equal(sPos, C<Label>(dlg, "labelPosOrg").Text);
             Assert.Empty(Ui.Messages);
         }
 

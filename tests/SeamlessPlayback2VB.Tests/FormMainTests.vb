@@ -95,9 +95,10 @@ Public Class FormMainTests
         Dim aud As MGPLAYOUTLib.MG_AUD_PROPS
         Playout.GetOutputProps(vid, aud)
         Assert.Equal(576, vid.nHeight)
+        Assert.Equal(MGPLAYOUTLib.eMGInterlace.kMGUpperFieldFirst, vid.eInterlace)
         Assert.Equal(2, aud.nChannels)
         Assert.Equal("<Media File>", Ctl(Of ComboBox)("comboBoxBack").Items(0))
-        Assert.Contains("mlbridge://Playout VB", Ui.Texts(Ctl(Of ComboBox)("comboBoxMGSink").Items))
+        Assert.Contains("mlbridge://Playout C#", Ui.Texts(Ctl(Of ComboBox)("comboBoxMGSink").Items))
         Assert.Equal(New String() {"DV Deck (IEEE 1394)", "DeckLink Studio [SDI]", "DeckLink Studio [HDMI]", "DeckLink Duo (2) [SDI]"}, Ui.Texts(Ctl(Of ComboBox)("comboOutput").Items))
         Assert.True(Ctl(Of CheckBox)("checkOutput").Enabled)
         Assert.Equal(Ctl(Of Panel)("panelPreview").Handle.ToInt32(), Playout.Window)
@@ -124,9 +125,9 @@ Public Class FormMainTests
         Assert.StartsWith("64x48@", Rows(0).SubItems(5).Text)
         Assert.Equal(arrPaths(0), Rows(0).SubItems(6).Text)
 
-        Ctl(Of ComboBox)("comboBoxMGSink").Text = "mlbridge://Playout VB"
+        Ctl(Of ComboBox)("comboBoxMGSink").Text = "mlbridge://Playout C#"
         Click("buttonAddSink")
-        Assert.Equal("mlbridge://Playout VB", Rows(1).SubItems(6).Text)
+        Assert.Equal("mlbridge://Playout C#", Rows(1).SubItems(6).Text)
 
         SelectRow(0)
         Ctl(Of ComboBox)("comboBoxTag").Text = "pause"
@@ -157,6 +158,11 @@ Public Class FormMainTests
 
         Click("btResetAll")
         Assert.Empty(Rows)
+        ' The playout runs under the name that the sink list offers.
+        Dim sink As ComboBox = Ctl(Of ComboBox)("comboBoxMGSink")
+        sink.SelectedIndex = sink.FindStringExact("mlbridge://Playout C#")
+        Click("buttonAddSink")
+        Assert.Equal("mlbridge://Playout C#", Rows(0).SubItems(6).Text)
         Assert.Empty(Ui.Messages)
     End Sub
 
@@ -422,7 +428,19 @@ Public Class FormMainTests
         Assert.Equal(0.4, dblIn, 3)
 
         Click("button1")
-        Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is FormBA AndAlso f.Visible)
+        Dim ba As FormBA = Obj(Of FormBA)("m_formBA")
+        Assert.True(ba.Visible)
+        ' With nothing selected the grid is the schedule: times of day, kept in time order.
+        Rows(0).Selected = False
+        Ui.Pump(50)
+        Dim grid As DataGridView = Ui.Find(Of DataGridView)(ba, "dataGridBreacs")
+        grid.Rows.Add("14:30:5", 0, "play", "0")
+        grid.Rows.Add("9:5:0", 0, "stop", "0")
+        Ui.Find(Of Button)(ba, "buttonSetBreacksSch").PerformClick()
+        Dim nCount As Integer = 0
+        Playout.ScheduleGetCount(nCount)
+        Assert.Equal(2, nCount)
+        Assert.Equal(New Object() {"9:5:0", "14:30:5"}, New Object() {grid.Rows(0).Cells(0).Value, grid.Rows(1).Cells(0).Value})
         Click("buttonSecondPreview")
         Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is SeamlessPlayback2.FormPreview)
         Click("buttonCGConfig")
