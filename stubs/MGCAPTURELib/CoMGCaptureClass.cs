@@ -54,8 +54,6 @@ namespace MGCAPTURELib
         eMGState m_eState = eMGState.MGS_Empty;
         object m_objSource;
         string m_sName;
-        int m_bVideo = 1;
-        int m_bAudio = 1;
         string m_sFileName;
         string m_sCurrentFile;
         int m_nNextFile;
@@ -107,9 +105,9 @@ namespace MGCAPTURELib
 
         bool IsRecording { get { return m_eState == eMGState.MGS_Running || m_eState == eMGState.MGS_Paused; } }
 
-        /// <summary>Switch the object's own preview; what is recorded keeps its codecs.</summary>
-        public void EnableVideo(int _nIndex, int _bEnable) { m_bVideo = _bEnable; }
-        public void EnableAudio(int _nIndex, int _bEnable) { m_bAudio = _bEnable; }
+        /// <summary>Switch the object's own preview, which is not drawn here; what is recorded keeps its codecs.</summary>
+        public void EnableVideo(int _nIndex, int _bEnable) { }
+        public void EnableAudio(int _nIndex, int _bEnable) { }
 
         /// <summary>Joins the capture to its source object; a missing source is refused.</summary>
         public void Init(object _pSource, string _sName)

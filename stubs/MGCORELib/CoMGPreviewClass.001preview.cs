@@ -115,20 +115,20 @@ namespace MGCORELib
         public void GetVideoOriginalTimes(int _nIndex, out double _dblSec, out int _nFrame)
         {
             RunClock();
-            _dblSec = m_watchTime.Elapsed.TotalSeconds;
-            double dblRate = 25;
             MGPLAYOUTLib.CoMGPlayoutClass playout = m_objSource as MGPLAYOUTLib.CoMGPlayoutClass;
-            if (playout != null)
+            if (playout == null)
             {
-                long lPos;
-                MGPLAYOUTLib.MG_VID_PROPS vidOut;
-                MGPLAYOUTLib.MG_AUD_PROPS audOut;
-                playout.GetCurrentPosition(out lPos);
-                playout.GetOutputProps(out vidOut, out audOut);
-                _dblSec = (double)lPos / MGPLAYOUTLib.CoMGPlayoutClass.ONESEC;
-                dblRate = vidOut.dblRate > 0 ? vidOut.dblRate : dblRate;
+                _dblSec = m_watchTime.Elapsed.TotalSeconds;
+                _nFrame = (int)(_dblSec * 25);
+                return;
             }
-            _nFrame = (int)(_dblSec * dblRate);
+            long lPos;
+            MG_VID_PROPS vidProps, vidPropsOpt;
+            MG_AUD_PROPS audProps;
+            playout.GetCurrentPosition(out lPos);
+            GetInitialProps(out vidProps, out audProps, out vidPropsOpt);
+            _dblSec = (double)lPos / MGPLAYOUTLib.CoMGPlayoutClass.ONESEC;
+            _nFrame = (int)(_dblSec * (vidProps.dblRate > 0 ? vidProps.dblRate : 25));
         }
 
         /// <summary>The output format of the preview and its video format after options; refused before Init.</summary>

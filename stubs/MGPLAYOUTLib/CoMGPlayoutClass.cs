@@ -175,8 +175,8 @@ namespace MGPLAYOUTLib
                 entry.m_bTag = true;
             else if (_sPath.Contains("://"))
             {
-                string sName = _sPath.Substring("mlbridge://".Length);
-                if (_sPath.StartsWith("mlbridge://", StringComparison.OrdinalIgnoreCase) && !StubObjects.List().Exists(o => o.Name == sName))
+                if (_sPath.StartsWith("mlbridge://", StringComparison.OrdinalIgnoreCase)
+                    && !StubObjects.List().Exists(o => o.Name == _sPath.Substring("mlbridge://".Length)))
                     throw new FileNotFoundException("No such MG sink", _sPath);
                 entry.m_vidProps = m_vidProps;
                 entry.m_audProps = m_audProps;
@@ -198,6 +198,7 @@ namespace MGPLAYOUTLib
                 if (!File.Exists(sPart))
                     throw new FileNotFoundException("File not found", sPart);
             using (TagLib.File file = TagLib.File.Create(sVideo))
+            using (TagLib.File separate = sAudio != sVideo ? TagLib.File.Create(sAudio) : null)
             {
                 entry.m_dblDuration = file.Properties.Duration.TotalSeconds;
                 entry.m_vidProps.nWidth = file.Properties.VideoWidth;
@@ -207,12 +208,10 @@ namespace MGPLAYOUTLib
                 foreach (TagLib.ICodec codec in file.Properties.Codecs)
                     if (codec is TagLib.Mpeg.VideoHeader)
                         entry.m_vidProps.dblRate = ((TagLib.Mpeg.VideoHeader)codec).VideoFrameRate;
-            }
-            using (TagLib.File file = TagLib.File.Create(sAudio))
-            {
-                entry.m_audProps.nChannels = file.Properties.AudioChannels;
-                entry.m_audProps.nSamplesPerSec = file.Properties.AudioSampleRate;
-                entry.m_audProps.nBitsPerSample = file.Properties.BitsPerSample > 0 ? file.Properties.BitsPerSample : 16;
+                TagLib.Properties audio = (separate ?? file).Properties;
+                entry.m_audProps.nChannels = audio.AudioChannels;
+                entry.m_audProps.nSamplesPerSec = audio.AudioSampleRate;
+                entry.m_audProps.nBitsPerSample = audio.BitsPerSample > 0 ? audio.BitsPerSample : 16;
             }
         }
 
