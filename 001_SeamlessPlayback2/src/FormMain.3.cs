@@ -829,10 +829,10 @@ namespace SeamlessPlayback2
         private void UpdateDemoMode()
         {
             // A missing DemoMode value reads as 0, so demo mode starts off.
-            int mode = (int)Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\\Software\\MediaLooks\\MLCharGen", "DemoMode", 0 );
+            int mode = (int)(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\\Software\\MediaLooks\\MLCharGen", "DemoMode", 0 ) ?? 0);
             checkBoxCGDemo.Checked = (mode>0) ? true : false;
 
-            string path = (string)Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\\Software\\MediaLooks\\MLCharGen", "DemoPath", "" );
+            string path = (string)(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\\Software\\MediaLooks\\MLCharGen", "DemoPath", "" ) ?? "");
             if( path != "")
                 FillFileLists( path );
 
