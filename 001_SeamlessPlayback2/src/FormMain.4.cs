@@ -133,10 +133,10 @@ namespace SeamlessPlayback2
 		/// </summary>
 		private void ThreadTest1()
 		{
-			buttonTest.Text	= "Stop Test 1";
-
 			try
 			{	
+				this.Invoke( new MethodInvoker( delegate { buttonTest.Text	= "Stop Test 1"; } ) );
+
 				while( true )
 				{
 					m_nTest1++;
@@ -148,8 +148,11 @@ namespace SeamlessPlayback2
 					// back.
 					int		nDelay		= rnd.Next( 1000 );
 
-					labelTest.BackColor	= (nDelay > 500) ? Color.FromArgb( 192, 0, 0 ) : Color.Red;
-					labelTest.Text		= "TEST 1 - " + m_nTest1.ToString( "0000" );
+					this.Invoke( new MethodInvoker( delegate
+					{
+						labelTest.BackColor	= (nDelay > 500) ? Color.FromArgb( 192, 0, 0 ) : Color.Red;
+						labelTest.Text		= "TEST 1 - " + m_nTest1.ToString( "0000" );
+					} ) );
 
 					int	nCount = 0;
 					m_objPlayout.GetFileCount( out nCount );
@@ -161,7 +164,7 @@ namespace SeamlessPlayback2
 
 					if( nDelay > 500 )
 					{
-						labelTest.BackColor	= Color.Green;
+						this.Invoke( new MethodInvoker( delegate { labelTest.BackColor	= Color.Green; } ) );
 						Thread.Sleep( nDelay );
 					}
 					else
@@ -172,8 +175,17 @@ namespace SeamlessPlayback2
 			{
 			}
 
-			buttonTest.Text	= "Stress Test 1";
-			labelTest.Visible	= false;
+			try
+			{
+				this.Invoke( new MethodInvoker( delegate
+				{
+					buttonTest.Text	= "Stress Test 1";
+					labelTest.Visible	= false;
+				} ) );
+			}
+			catch(Exception)
+			{
+			}
 		}
 
 		private void buttonTest2_Click(object sender, System.EventArgs e)
@@ -236,10 +248,10 @@ namespace SeamlessPlayback2
 
 		private void ThreadTest2()
 		{
-			buttonTest2.Text	= "Stop Test 2";
-
 			try
 			{	
+				this.Invoke( new MethodInvoker( delegate { buttonTest2.Text	= "Stop Test 2"; } ) );
+
 				while( true )
 				{
 					m_nTest2++;
@@ -256,7 +268,7 @@ namespace SeamlessPlayback2
 					// two seconds of play.
 					Thread.Sleep( nDelay + 2000 );
 
-					labelTest2.Text	= "T2 - [" + m_arrFiles[m_nCurFile] + "] " + m_nTest2.ToString( "0000" );
+					this.Invoke( new MethodInvoker( delegate { labelTest2.Text	= "T2 - [" + m_arrFiles[m_nCurFile] + "] " + m_nTest2.ToString( "0000" ); } ) );
 
 					// AddFile returns the new item's index in nNew, so the new file is selected
 					// before item 0 is removed. The list length stays constant, and a removal
@@ -268,15 +280,24 @@ namespace SeamlessPlayback2
 
 					m_nCurFile++;
 
-					UpdateList();
+					this.Invoke( new MethodInvoker( delegate { UpdateList(); } ) );
 				}
 			}
 			catch(Exception)
 			{
 			}
 
-			labelTest2.Visible	= false;
-			buttonTest2.Text	= "Stress Test 2";
+			try
+			{
+				this.Invoke( new MethodInvoker( delegate
+				{
+					labelTest2.Visible	= false;
+					buttonTest2.Text	= "Stress Test 2";
+				} ) );
+			}
+			catch(Exception)
+			{
+			}
 		}
 
 		private void FormMain_DragDrop(object sender, System.Windows.Forms.DragEventArgs e)
@@ -464,6 +485,8 @@ namespace SeamlessPlayback2
 			btPlay.Enabled						= true;
 			btPause.Enabled						= true;
 			btStop.Enabled						= true;
+			panelStreaming.Enabled				= true;
+			panelOutput.Enabled					= comboOutput.Items.Count > 0;
 			buttonConvert.Text		= "Convert to WMV or AVI File";
 			m_bFileConvert			= false;
 			labelFileConvert.Visible			= false;

@@ -327,6 +327,7 @@ namespace SeamlessPlayback2.Tests
                 Assert.True(Ui.Until(() => C<Label>("labelFileConvert").Text.StartsWith("CONVERSION: ")));
                 Assert.True(Ui.Until(() => convert.Text == "Convert to WMV or AVI File", 8000));
                 Assert.True(new FileInfo(sOut).Length > 0);
+                Assert.True(C<Panel>("panelStreaming").Enabled && C<Panel>("panelOutput").Enabled);
             }
             Assert.Empty(Ui.Messages);
         }
