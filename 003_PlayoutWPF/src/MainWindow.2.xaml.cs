@@ -232,6 +232,9 @@ namespace Playout_WPF
                 
                 SetOutputRes();
 
+                if (bOutput && comboOutputDevice.Items.Count != 0)
+                    checkOutput_Checked(checkOutput, new RoutedEventArgs());
+
                 mediaElementPreview.Source = new Uri(string.Format("mlbridge://{0}", id));
                 mediaElementPreview.Play();
             }
@@ -409,9 +412,8 @@ namespace Playout_WPF
             {
                 // The engine entries are removed first, using the Tag still stored on each
                 // selected row. The rows themselves are removed only after that.
-                for (int i = listFiles.SelectedItems.Count; i > 0; i--)
+                foreach (MediaFile m in listFiles.SelectedItems.Cast<MediaFile>().OrderByDescending(x => x.Tag).ToList())
                 {
-                    MediaFile m = (MediaFile)listFiles.SelectedItems[i - 1];
                     int nTag = m.Tag;
                     m_objPlayout.RemoveFile(nTag);
                 }
