@@ -2460,12 +2460,12 @@ namespace MGLiveSourceTSE
 
         private void UpdateDemoMode()
         {
-            int nDemoMode = (int)(Registry.GetValue("HKEY_CURRENT_USER\\Software\\AlnoDex\\MLCharGen", "DemoMode", 0));
+            int nDemoMode = (int)(Registry.GetValue("HKEY_CURRENT_USER\\Software\\AlnoDex\\MLCharGen", "DemoMode", 0) ?? 0);
             // The registry value may be missing, in which case the default of 0 means demo mode is
             // off.
             checkBoxCGDemo.Checked = (nDemoMode > 0) != false;
 
-            string sPath = (string)(Registry.GetValue("HKEY_CURRENT_USER\\Software\\AlnoDex\\MLCharGen", "DemoPath", ""));
+            string sPath = (string)(Registry.GetValue("HKEY_CURRENT_USER\\Software\\AlnoDex\\MLCharGen", "DemoPath", "") ?? "");
             if (sPath != "")
             {
                 FillFileLists(sPath);
