@@ -471,6 +471,8 @@ namespace LiveSource_WPF
             // The output sink is closed along with the source because it is fed from this live
             // source.
             iDeckLinlSink.Close();
+            groupBox1.IsEnabled = true;
+            buttonStopLiveSource.IsEnabled = false;
         }
 
         // Start: Decklink rendering
