@@ -189,7 +189,27 @@ namespace MLGRABBERLib
 
         public void Dispose()
         {
-            this.Finalize();
+            Monitor.Enter((object)this);
+            try
+            {
+                if (this.m_ConnectionPoint != null)
+                {
+                    if (this.m_aEventSinkHelpers != null)
+                    {
+                        foreach (IMLGrabberEvents_SinkHelper sinkHelper in this.m_aEventSinkHelpers)
+                        {
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                        }
+                    }
+                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                    this.m_ConnectionPoint = null;
+                    this.m_aEventSinkHelpers = null;
+                }
+            }
+            finally
+            {
+                Monitor.Exit((object)this);
+            }
             GC.SuppressFinalize((object)this);
         }
     }

@@ -64,26 +64,4 @@ namespace MLGRABBERLib
                 fn(_dblTime, _nMediaTime, 0, 0, 0);
         }
     }
-
-    internal sealed partial class IMLGrabberEvents_EventProvider
-    {
-        /// <summary>Detaches every sink still advised (Dispose calls it).</summary>
-        public void Finalize()
-        {
-            Monitor.Enter(this);
-            try
-            {
-                if (m_ConnectionPoint == null || m_aEventSinkHelpers == null)
-                    return;
-                foreach (IMLGrabberEvents_SinkHelper sink in m_aEventSinkHelpers)
-                    m_ConnectionPoint.Unadvise(sink.m_dwCookie);
-                m_aEventSinkHelpers = null;
-                m_ConnectionPoint = null;
-            }
-            finally
-            {
-                Monitor.Exit(this);
-            }
-        }
-    }
 }
