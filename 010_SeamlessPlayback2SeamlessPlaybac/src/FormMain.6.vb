@@ -281,14 +281,16 @@ Partial Public Class FormMain
     ''' half the jumps come back to back.
     ''' </summary>
     Private Sub ThreadTest1()
-        buttonTest.Text = "Stop Test 1"
         Try
+            Me.Invoke(New MethodInvoker(Sub() buttonTest.Text = "Stop Test 1"))
             While (1 = 1)
                 m_nTest1 += 1
                 Dim dwRandom1 As New Random
                 Dim nCount As Integer = dwRandom1.Next(1000)
-                labelTest.BackColor = IIf(nCount > 500, Color.FromArgb(192, 0, 0), Color.Red)
-                labelTest.Text = "TEST 1 - " & m_nTest1.ToString("0000")
+                Me.Invoke(New MethodInvoker(Sub()
+                                                labelTest.BackColor = IIf(nCount > 500, Color.FromArgb(192, 0, 0), Color.Red)
+                                                labelTest.Text = "TEST 1 - " & m_nTest1.ToString("0000")
+                                            End Sub))
 
                 Dim dwFilesCount As Integer = 0
                 m_objPlayout.GetFileCount(dwFilesCount)
@@ -299,7 +301,7 @@ Partial Public Class FormMain
                 m_objPlayout.SetPlayedFile(dwFile)
 
                 If (nCount > 500) Then
-                    labelTest.BackColor = Color.Green
+                    Me.Invoke(New MethodInvoker(Sub() labelTest.BackColor = Color.Green))
                     Thread.Sleep(nCount)
                 Else
                     Thread.Sleep(0)
@@ -307,8 +309,13 @@ Partial Public Class FormMain
             End While
         Catch ex As Exception
         End Try
-        buttonTest.Text = "Stress Test 1"
-        labelTest.Visible = False
+        Try
+            Me.Invoke(New MethodInvoker(Sub()
+                                            buttonTest.Text = "Stress Test 1"
+                                            labelTest.Visible = False
+                                        End Sub))
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub buttonTest2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonTest2.Click
@@ -362,8 +369,8 @@ Partial Public Class FormMain
     ''' index 0, so the playlist is back to a single entry after each cycle.
     ''' </summary>
     Private Sub ThreadTest2()
-        buttonTest2.Text = "Stop Test 2"
         Try
+            Me.Invoke(New MethodInvoker(Sub() buttonTest2.Text = "Stop Test 2"))
             While (1 = 1)
                 m_nTest2 += 1
                 Dim dwRandom1 As New Random
@@ -373,7 +380,7 @@ Partial Public Class FormMain
                 m_nCurFile = m_nCurFile Mod (m_arrFiles.GetLength(0))
 
                 Thread.Sleep(nCount + 2000)
-                labelTest2.Text = "T2 - [" & m_arrFiles(m_nCurFile) & "] " & m_nTest2.ToString("0000")
+                Me.Invoke(New MethodInvoker(Sub() labelTest2.Text = "T2 - [" & m_arrFiles(m_nCurFile) & "] " & m_nTest2.ToString("0000")))
                 Dim dwIndex As Integer = 0
                 m_objPlayout.AddFile(m_arrFiles(m_nCurFile), dwIndex)
                 ' dwIndex holds the position AddFile gave to the new file. The switch happens
@@ -381,12 +388,17 @@ Partial Public Class FormMain
                 m_objPlayout.SetPlayedFile(dwIndex)
                 m_objPlayout.RemoveFile(0)
                 m_nCurFile += 1
-                UpdateList()
+                Me.Invoke(New MethodInvoker(AddressOf UpdateList))
             End While
         Catch ex As Exception
         End Try
-        labelTest2.Visible = False
-        buttonTest2.Text = "Stress Test 2"
+        Try
+            Me.Invoke(New MethodInvoker(Sub()
+                                            labelTest2.Visible = False
+                                            buttonTest2.Text = "Stress Test 2"
+                                        End Sub))
+        Catch ex As Exception
+        End Try
     End Sub
     Private Sub FormMain_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
@@ -545,6 +557,8 @@ Partial Public Class FormMain
         btPlay.Enabled = True
         btPause.Enabled = True
         btStop.Enabled = True
+        panelStreaming.Enabled = True
+        panelOutput.Enabled = comboOutput.Items.Count > 0
         buttonConvert.Text = "Convert to WMV or AVI File"
         m_bFileConvert = False
         labelFileConvert.Visible = False

@@ -323,6 +323,7 @@ Public Class FormMainTests
         Assert.True(Ui.Until(Function() Ctl(Of Button)("buttonConvert").Text <> "Stop Conversion", 8000))
         Assert.True(File.Exists(sOut))
         Assert.True(Ctl(Of Button)("btPlay").Enabled)
+        Assert.True(Ctl(Of Panel)("panelStreaming").Enabled AndAlso Ctl(Of Panel)("panelOutput").Enabled)
         Assert.Empty(Ui.Messages)
     End Sub
 
