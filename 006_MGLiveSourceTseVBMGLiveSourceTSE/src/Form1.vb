@@ -1021,8 +1021,8 @@ Public Class Form1
         End If
     End Sub
     Private Sub UpdateDemoMode()
-        Dim nDemo As Integer = Fix(Registry.GetValue("HKEY_CURRENT_USER\Software\AlnoDex\MLCharGen", _
-            "DemoMode", 0))
+        Dim nDemo As Integer = Fix(If(Registry.GetValue("HKEY_CURRENT_USER\Software\AlnoDex\MLCharGen", _
+            "DemoMode", 0), 0))
         checkBoxCGDemo.Checked = IIf(nDemo > 0, True, False)
 
         ' A missing value gives "" and a missing key gives Nothing. VB compares Nothing equal to

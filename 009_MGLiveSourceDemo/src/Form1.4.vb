@@ -569,7 +569,7 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub UpdateDemoMode()
-        Dim nValue As Integer = Fix(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\AlnoDex\MLCharGen", "DemoMode", 0))
+        Dim nValue As Integer = Fix(If(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\AlnoDex\MLCharGen", "DemoMode", 0), 0))
         checkBoxCGDemo.Checked = IIf(Fix(nValue) > 0, True, False)
 
         Dim sPath As String = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\AlnoDex\MLCharGen", "DemoPath", "")
