@@ -46,7 +46,7 @@ Partial Class FormMain
     Private WithEvents buttonSecondPreview As System.Windows.Forms.Button
 
     'Required by the Windows Form Designer: lays out the controls declared in FormMain.vb,
-    'FormMain.2.vb and this file. Handlers are joined by their Handles clauses.
+    'FormMain.HelpersAndControls.vb and this file. Handlers are joined by their Handles clauses.
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FormMain))
