@@ -63,7 +63,7 @@ namespace SeamlessPlayback2
                 //get breaks
                 Int32 b_nBreaksCount = 0;
                 double b_nAbsTime = 0;
-                Int32 b_nRepeateTimes = 0;
+                Int32 b_nRepeatTimes = 0;
                 double b_nPlayTimeInterval = 0;
                 string b_strEventType = string.Empty;
                 string b_strEventParam = string.Empty;
@@ -87,7 +87,7 @@ namespace SeamlessPlayback2
                         m_objPlayout.BreaksGetCount(playlistIndex, ref b_nBreaksCount);
                         for (int i = 0; i < b_nBreaksCount; i++)
                         {
-                            m_objPlayout.BreaksGet(playlistIndex, i, ref b_nAbsTime, ref b_nRepeateTimes, ref b_nPlayTimeInterval,
+                            m_objPlayout.BreaksGet(playlistIndex, i, ref b_nAbsTime, ref b_nRepeatTimes, ref b_nPlayTimeInterval,
                                                    ref b_strEventType, ref b_strEventParam);
                             // For a "break" event the param is a playlist index, e.g. param "3"
                             // shows the name of file 3; other types or non-numeric params get an
@@ -121,12 +121,12 @@ namespace SeamlessPlayback2
                     {
                         for (int i = 0; i < b_nScheduleCount; i++)
                         {
-                            m_objPlayout.ScheduleGet(i, ref time, ref b_nRepeateTimes, ref b_nPlayTimeInterval,
+                            m_objPlayout.ScheduleGet(i, ref time, ref b_nRepeatTimes, ref b_nPlayTimeInterval,
                                                    ref b_strEventType, ref b_strEventParam);
                             // Time is shown as day.month.year hour:minute:second without zero
                             // padding, e.g. 5.3.2024 9:7:0; Str2MGTime must be able to parse this
                             // text back.
-                            dataGridBreacs.Rows.Add(string.Format("{0}.{1}.{2} {3}:{4}:{5}", time.nDay, time.nMonth, time.nYear, time.nHour, time.nMinute, time.nSecond), b_nRepeateTimes, b_nPlayTimeInterval,
+                            dataGridBreacs.Rows.Add(string.Format("{0}.{1}.{2} {3}:{4}:{5}", time.nDay, time.nMonth, time.nYear, time.nHour, time.nMinute, time.nSecond), b_nRepeatTimes, b_nPlayTimeInterval,
                                                       b_strEventType, b_strEventParam);
                         }
                     }

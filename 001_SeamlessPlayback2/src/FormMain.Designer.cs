@@ -1770,7 +1770,7 @@ namespace SeamlessPlayback2
             this.MaximizeBox = false;
             this.Name = "FormMain";
             this.Text = "Broadcast Automation Platform - MediaLooks MG Playout Demo";
-            this.Load += new System.EventHandler(this.Form1_Load);
+            this.Load += new System.EventHandler(this.FormMain_Load);
             this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.FormMain_FormClosing);
             ((System.ComponentModel.ISupportInitialize)(this.trackAll)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.trackCurrent)).EndInit();

@@ -13,7 +13,7 @@ namespace SeamlessPlayback2
         /// Creates the playout (its video on the preview panel) and the objects around it, joins the
         /// handlers the designer does not join, and fills the lists.
         /// </summary>
-        private void Form1_Load(object sender, System.EventArgs e)
+        private void FormMain_Load(object sender, System.EventArgs e)
         {
             this.DragDrop += new DragEventHandler(this.FormMain_DragDrop);
             this.DragEnter += new DragEventHandler(this.FormMain_DragEnter);

@@ -543,13 +543,13 @@ namespace SeamlessPlayback2
 			{
 				double dblInPoint = 0;
 				double dblOutPoint = 0;
-				double dblStartTime = 0;
+				double dblDuration = 0;
 				Int32 nInOutType = 0;
 				string strFile = "";
 				try
 				{
 					m_objPlayout.SetTargetFile((Int32)this.listFiles.SelectedItems[0].Tag);
-					m_objPlayout.GetInOut(ref dblInPoint, ref dblOutPoint, ref dblStartTime, ref nInOutType);
+					m_objPlayout.GetInOut(ref dblInPoint, ref dblOutPoint, ref dblDuration, ref nInOutType);
 					m_objPlayout.GetFileName((Int32)this.listFiles.SelectedItems[0].Tag, out strFile);
 				}
 				catch(Exception ex) {}

@@ -460,9 +460,9 @@ namespace SeamlessPlayback2
             double in_pt = 0;
             double out_pt = 0;
             double dur_pt = 0;
-            int eor = 0;
+            int nInOutType = 0;
             m_objPlayout.SetTargetFile( nFile );
-            m_objPlayout.GetInOut(ref in_pt, ref out_pt, ref dur_pt, ref eor);
+            m_objPlayout.GetInOut(ref in_pt, ref out_pt, ref dur_pt, ref nInOutType);
             
             try
             {
@@ -513,7 +513,7 @@ namespace SeamlessPlayback2
         {
             try 
             {
-                long durationAll=0, durationCur=0;
+                long durationAll=0, positionAll=0;
 
                 // The seeking lock keeps the target-file selection and the reads that follow from
                 // mixing with another seek or position update that picks a different target.
@@ -523,13 +523,13 @@ namespace SeamlessPlayback2
                 durationAll=0;
                 m_objPlayout.GetDuration(out durationAll);
 
-                durationCur = 0;
-                m_objPlayout.GetCurrentPosition(out durationCur);
+                positionAll = 0;
+                m_objPlayout.GetCurrentPosition(out positionAll);
     
                 // This scales by trackCurrent.Maximum but writes trackAll, so the two sliders must
                 // share one Maximum for the value to stay in range.
-                trackAll.Value =(int)(durationAll > 0 ? durationCur*trackCurrent.Maximum/durationAll : 0); 
-                labelPosAll.Text = RT2String(durationCur) + " / " + RT2String(durationAll);
+                trackAll.Value =(int)(durationAll > 0 ? positionAll*trackCurrent.Maximum/durationAll : 0); 
+                labelPosAll.Text = RT2String(positionAll) + " / " + RT2String(durationAll);
                 }
 
             }
@@ -621,8 +621,8 @@ namespace SeamlessPlayback2
                         // GetCurrentPosition reports 100-ns units, so dividing by 10,000,000 gives
                         // seconds; e.g. 150,000,000 becomes 15.0 s.
                         double positionpt=position/10000000.0;
-                        int fileState = 0;
-                        m_objPlayout.GetInOut(ref inpt, ref outpt, ref durationpt, ref fileState );
+                        int nInOutType = 0;
+                        m_objPlayout.GetInOut(ref inpt, ref outpt, ref durationpt, ref nInOutType );
                             
                         // An out point of zero or less means none is set, so the file's duration
                         // stands in for it; an out point past the duration stretches the scale so
@@ -683,13 +683,13 @@ namespace SeamlessPlayback2
                     if( !trackCurrent.Capture )
                     {
                         double inpt=0, outpt=0, durationpt=0;
-                        int fileState = 0;
-                        m_objPlayout.GetInOut(ref inpt, ref outpt, ref durationpt, ref fileState );
+                        int nInOutType = 0;
+                        m_objPlayout.GetInOut(ref inpt, ref outpt, ref durationpt, ref nInOutType );
                         
                         // In and out points come back in seconds, but SetPositions takes 100-ns
                         // units, so they are scaled and rounded before the seek is clamped.
-                        long inptnr = (long)Math.Round(inpt*10000000);
-                        long outptnr = (long)Math.Round(outpt*10000000);
+                        long inptnr = (long)Math.Round(inpt*DS_ONESEC);
+                        long outptnr = (long)Math.Round(outpt*DS_ONESEC);
                     
                         // An out point of zero means none is set, so only a positive out point
                         // caps the seek; the in point floor always applies.
@@ -872,8 +872,8 @@ namespace SeamlessPlayback2
                 for(int i=0; i< nComps; i++)
                 {
                     string sName;
-                    string sFilter;
-                    m_objMLCharGen.CompositionsGetByIndex(i, out sName, out sFilter );    
+                    string sDescription;
+                    m_objMLCharGen.CompositionsGetByIndex(i, out sName, out sDescription );    
                     // Only overlays whose composition exists in the loaded file are enabled; all
                     // are disabled first.
                     if( sName == "logo")

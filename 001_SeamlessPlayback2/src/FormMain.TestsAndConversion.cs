@@ -210,15 +210,15 @@ namespace SeamlessPlayback2
 
 					m_arrFiles	= new String[nCount];
 
-					String	sDummy;
+					String	sFileName;
 					for( int i=0; i<nCount; i++ )
 					{
 						// Index 0 is always read and removed because each RemoveFile shifts the
 						// remaining items forward. After nCount passes the playout list is empty
 						// and m_arrFiles keeps the original order.
-						m_objPlayout.GetFileName( 0, out sDummy );
+						m_objPlayout.GetFileName( 0, out sFileName );
 						m_objPlayout.RemoveFile( 0 );
-						m_arrFiles[i] = sDummy;
+						m_arrFiles[i] = sFileName;
 					}
 
 					// Only the first file is queued before Start; ThreadTest2 appends the rest one
@@ -349,7 +349,7 @@ namespace SeamlessPlayback2
 				m_objPlayout.KeepRate( 0 );
 
 				m_objPlayout.SetBackground( "none" );
-				m_objPlayout.SetPlayingMode(0, 0);	
+				m_objPlayout.SetPlayingMode(MGPLAYOUTLib.eMGPlayingMode.MG_PM_AVAILABLE_SOURCES, 0);	
 				m_objPlayout.SetPlayedFile( 0 );
 
 				// FilterIndex is 1-based, so 1 is the first filter of saveFileConvert and goes to
@@ -370,10 +370,10 @@ namespace SeamlessPlayback2
 					MLCAPTUREASFLib.MG_TIMECODE	oTC = new MLCAPTUREASFLib.MG_TIMECODE();
 					m_objASFCapture.SetStartTimecode( ref oTC );
 
-					MLCAPTUREASFLib.PUBLISH_PROPS	oPPetty = new MLCAPTUREASFLib.PUBLISH_PROPS();
-					oPPetty.bFileCapture	= 1;
-					oPPetty.bsFileName		= saveFileConvert.FileName;
-					m_objASFCapture.SetPublishProps( ref oPPetty );
+					MLCAPTUREASFLib.PUBLISH_PROPS	oPublishProps = new MLCAPTUREASFLib.PUBLISH_PROPS();
+					oPublishProps.bFileCapture	= 1;
+					oPublishProps.bsFileName		= saveFileConvert.FileName;
+					m_objASFCapture.SetPublishProps( ref oPublishProps );
 
 					m_objASFCapture.Start( 1 );
 				}
@@ -478,7 +478,7 @@ namespace SeamlessPlayback2
 			m_objPlayout.KeepRate( 1 );
 
 			// Looping comes back from the checkbox because StartConversion forced it off.
-			m_objPlayout.SetPlayingMode( 0, (checkLoop.Checked==true)?1:0 );
+			m_objPlayout.SetPlayingMode( MGPLAYOUTLib.eMGPlayingMode.MG_PM_AVAILABLE_SOURCES, (checkLoop.Checked==true)?1:0 );
 		
 			trackAll.Enabled					= true;	
 			trackCurrent.Enabled				= true;

@@ -247,7 +247,7 @@ namespace SeamlessPlayback2
             // Converts the sub-second remainder (100 ns units) to a frame count at the current
             // output rate, falling back to 25 fps when no rate is known. Example at 25 fps: lValue
             // 12,345,000,000 gives 1234 s = 00:20:34 and a 5,000,000 remainder, so frame 12.
-            Int64 frame = (Int64)((lValue % FormMain.DS_ONESEC) * (m_vidProps.dblRate != 0 ? m_vidProps.dblRate : 25) / 10000000);
+            Int64 frame = (Int64)((lValue % FormMain.DS_ONESEC) * (m_vidProps.dblRate != 0 ? m_vidProps.dblRate : 25) / FormMain.DS_ONESEC);
 
             return hour.ToString("00") + ":" + min.ToString("00") + ":" + second.ToString("00") + ":" + frame.ToString("00");
         }

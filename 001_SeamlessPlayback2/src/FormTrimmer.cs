@@ -847,25 +847,25 @@ namespace SeamlessPlayback2
                 else
                 {
                     int nUse = 0;
-                    MGPLAYOUTLib.tagRECT Crop = new MGPLAYOUTLib.tagRECT();
+                    MGPLAYOUTLib.tagRECT Borders = new MGPLAYOUTLib.tagRECT();
                     // GetBorders fills the border fields (BL, BT, BR, BB) and GetVideoCropping
-                    // below fills the crop fields, whatever the local names say. Each checkbox is
-                    // derived from whether its rectangle is nonzero; nUse is not consulted.
-                    pVideo.GetBorders(ref Crop, ref nUse);
-                    numericBL.Value = Crop.left;
-                    numericBT.Value = Crop.top;
-                    numericBR.Value = Crop.right;
-                    numericBB.Value = Crop.bottom;
-                    checkBoxBorders.Checked = CheckCondition(Crop.left != 0 || Crop.top != 0 || Crop.right != 0 || Crop.bottom != 0, true, false);
+                    // below fills the crop fields. Each checkbox is derived from
+                    // whether its rectangle is nonzero; nUse is not consulted.
+                    pVideo.GetBorders(ref Borders, ref nUse);
+                    numericBL.Value = Borders.left;
+                    numericBT.Value = Borders.top;
+                    numericBR.Value = Borders.right;
+                    numericBB.Value = Borders.bottom;
+                    checkBoxBorders.Checked = CheckCondition(Borders.left != 0 || Borders.top != 0 || Borders.right != 0 || Borders.bottom != 0, true, false);
 
                     nUse = 0;
-                    MGPLAYOUTLib.tagRECT Borders = new MGPLAYOUTLib.tagRECT();
-                    pVideo.GetVideoCropping(ref Borders, ref nUse);
-                    numericL.Value = Borders.left;
-                    numericT.Value = Borders.top;
-                    numericR.Value = Borders.right;
-                    numericB.Value = Borders.bottom;
-                    checkBoxCrop.Checked = CheckCondition(Borders.left != 0 || Borders.top != 0 || Borders.right != 0 || Borders.bottom != 0, true, false);
+                    MGPLAYOUTLib.tagRECT Crop = new MGPLAYOUTLib.tagRECT();
+                    pVideo.GetVideoCropping(ref Crop, ref nUse);
+                    numericL.Value = Crop.left;
+                    numericT.Value = Crop.top;
+                    numericR.Value = Crop.right;
+                    numericB.Value = Crop.bottom;
+                    checkBoxCrop.Checked = CheckCondition(Crop.left != 0 || Crop.top != 0 || Crop.right != 0 || Crop.bottom != 0, true, false);
                 }
             }
             catch (Exception)
