@@ -283,12 +283,12 @@ namespace Playout_WPF
         {
             int nTag = 0;
             string sFileName = string.Empty;
-            string ofileName = string.Empty;
+            string fullPath = string.Empty;
             string state = string.Empty;
 
-            double startTime = 0;
-            double t1 = 0;
-            double t2 = 0;
+            double dblIn = 0;
+            double dblOut = 0;
+            double dblDuration = 0;
             double fileStartTime = 0;
 
             MGPLAYOUTLib.MG_VID_PROPS initialVideoProps = new MGPLAYOUTLib.MG_VID_PROPS();
@@ -311,15 +311,15 @@ namespace Playout_WPF
             try
             {
 
-                m_objPlayout.GetFileName(nTag, out ofileName);
+                m_objPlayout.GetFileName(nTag, out fullPath);
                 lock (m_csSeeking)
                 {
                     // The in/out query on the next line applies to the targeted file, which is why
                     // the two calls stay inside the same lock.
                     m_objPlayout.SetTargetFile(nTag);
 
-                    int ln = 0;
-                    m_objPlayout.GetInOut(ref startTime, ref t1 , ref t2, ref ln);
+                    int nInOutType = 0;
+                    m_objPlayout.GetInOut(ref dblIn, ref dblOut , ref dblDuration, ref nInOutType);
                     m_objPlayout.GetFileStartTime(nTag, ref fileStartTime);
 
                     m_objPlayout.GetInitialProps(ref initialVideoProps, ref initialAudioProps, ref currentVideoProps);
@@ -346,35 +346,35 @@ namespace Playout_WPF
             if (initialVideoProps.nAspectX != 0 && initialVideoProps.nAspectY != 0)
                 formatInfo += " " + initialVideoProps.nAspectX.ToString() + ":" + initialVideoProps.nAspectY.ToString();
 
-            string duration;
-            duration = (initialAudioProps.nSamplesPerSec / 1000.0).ToString("N2") + " KHz " +
+            string audioInfo;
+            audioInfo = (initialAudioProps.nSamplesPerSec / 1000.0).ToString("N2") + " KHz " +
                        initialAudioProps.nChannels + " Ch " +
                        initialAudioProps.nBitsPerSample + " Bit";
             // With no channels the audio description is replaced by "No Audio".
             if (initialAudioProps.nChannels <= 0)
-                duration = "No Audio";
+                audioInfo = "No Audio";
 
-            string strTime2;
-            strTime2 = DBL2String(t1);
+            string strOut;
+            strOut = DBL2String(dblOut);
 
-            // When t1 is before startTime, t2 is shown in parentheses instead. When the two are
+            // When dblOut is before dblIn, dblDuration is shown in parentheses instead. When the two are
             // equal, the value is shown as "N.A.".
-            if (t1 < startTime)
+            if (dblOut < dblIn)
             {
-                strTime2 = "(" + DBL2String(t2) + ")";
+                strOut = "(" + DBL2String(dblDuration) + ")";
             }
-            else if (t1 == startTime)
-                strTime2 = "N.A.";
+            else if (dblOut == dblIn)
+                strOut = "N.A.";
 
             {
                 MediaFile m = new MediaFile(sFileName,
                     state,
-                    DBL2String(startTime),
-                    DBL2String(t1),
+                    DBL2String(dblIn),
+                    DBL2String(dblOut),
                     DBL2String(fileStartTime),
-                    DBL2String(t2),
-                    ofileName,
-                    string.Format("{0} -- {1}", formatInfo, duration),
+                    DBL2String(dblDuration),
+                    fullPath,
+                    string.Format("{0} -- {1}", formatInfo, audioInfo),
                     nTag);
 
                 listFiles.Items.Add(m);
@@ -425,10 +425,10 @@ namespace Playout_WPF
                     listFiles.Items.Remove(listFiles.SelectedItems[i - 1]);
                 }
                 // The tags of the remaining rows are rewritten afterwards.
-                UptateTags();
+                UpdateTags();
             }
         }
-        void UptateTags()
+        void UpdateTags()
         {
             // Each row's Tag is set to its row index, so the first row gets 0.
             if (listFiles.Items.Count != 0)

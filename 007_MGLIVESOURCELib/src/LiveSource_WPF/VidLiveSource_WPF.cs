@@ -74,11 +74,11 @@ namespace LiveSource_WPF
         /// <summary>
         /// MGDeckLink instance
         /// </summary>
-        private CoDeckLinkSink          mGDeckLinlSink;
+        private CoDeckLinkSink          mGDeckLinkSink;
         /// <summary>
         /// Interface representing MGDeckLink
         /// </summary>
-        private MGDECKLINKLib.IMGObject iDeckLinlSink;
+        private MGDECKLINKLib.IMGObject iDeckLinkSink;
         /// <summary>
         /// Character Generator
         /// </summary>
@@ -111,9 +111,9 @@ namespace LiveSource_WPF
             iPreview = mGLiveSource as MGLIVESOURCELib.IMGPreview;
 
             // Get DeckLink sink
-            mGDeckLinlSink = new CoDeckLinkSink();
+            mGDeckLinkSink = new CoDeckLinkSink();
             // Query interface
-            iDeckLinlSink = mGDeckLinlSink as MGDECKLINKLib.IMGObject;
+            iDeckLinkSink = mGDeckLinkSink as MGDECKLINKLib.IMGObject;
 
             // Make sure we don't render preview and enable aspect correction
             iPreview.EnableVideo(0, 0);
@@ -155,23 +155,23 @@ namespace LiveSource_WPF
             // Receives the number of output devices. If it is 0, the list stays empty and no
             // selection is made.
             int m_nDevCount = 0;
-            mGDeckLinlSink.GetAvailableDeviceCount(out m_nDevCount, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
+            mGDeckLinkSink.GetAvailableDeviceCount(out m_nDevCount, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
 
             for (int i = 0; i < m_nDevCount; ++i)
             {
                 string sDeviceName;
-                mGDeckLinlSink.GetDeviceName(i, out sDeviceName, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
+                mGDeckLinkSink.GetDeviceName(i, out sDeviceName, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
                 int nLines;
                 // Select device
-                mGDeckLinlSink.SetDevice(sDeviceName, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
+                mGDeckLinkSink.SetDevice(sDeviceName, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
                 // Get linese count
-                mGDeckLinlSink.GetLinesCount( out nLines, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
+                mGDeckLinkSink.GetLinesCount( out nLines, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
                 // Get output lines names
                 for (int j = 0; j < nLines; ++j)
                 {
                     string sLineName;
                     // Get line name
-                    mGDeckLinlSink.GetLineName(j, out sLineName, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
+                    mGDeckLinkSink.GetLineName(j, out sLineName, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
                     // Add device line information 
                     comboOutputDevice.Items.Add( new CDeviceInfo(((int)MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink), sDeviceName, j, sDeviceName + " [" + sLineName + "]" ) );
                 }
@@ -439,9 +439,7 @@ namespace LiveSource_WPF
             object  Owner = new object();
             // A new GUID on every Start gives each session its own id. A restarted source never
             // reuses the name the previous preview was bound to.
-            Guid    tmptest = Guid.NewGuid();
-
-            id = string.Format("MGLiveSource-{0}", tmptest.ToString());
+            id = string.Format("MGLiveSource-{0}", Guid.NewGuid().ToString());
             // The id passed to Init is the same string the preview Uri is built from below.
             // MediaElement reaches this live source only through that name, so both must use the
             // same id.
@@ -470,7 +468,7 @@ namespace LiveSource_WPF
             mGLiveSource.Close();
             // The output sink is closed along with the source because it is fed from this live
             // source.
-            iDeckLinlSink.Close();
+            iDeckLinkSink.Close();
             groupBox1.IsEnabled = true;
             buttonStopLiveSource.IsEnabled = false;
         }
@@ -489,20 +487,20 @@ namespace LiveSource_WPF
                     try
                     {
                         // To be safe: stop sink
-                        iDeckLinlSink.Close();
+                        iDeckLinkSink.Close();
                     }
                     catch (Exception)
                     { }
 
                     // Set device
-                    mGDeckLinlSink.SetDevice(devInfo.m_sDevice, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
+                    mGDeckLinkSink.SetDevice(devInfo.m_sDevice, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
                     // The line index stored in CDeviceInfo selects the output connector on the
                     // chosen device.
-                    mGDeckLinlSink.SetLine(devInfo.m_nOutput, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
+                    mGDeckLinkSink.SetLine(devInfo.m_nOutput, MGDECKLINKLib.eMGDeviceType.eMGDT_DeckLink);
                     // Init head
-                    iDeckLinlSink.Init(mGLiveSource, "MG DeckLink Sink");
+                    iDeckLinkSink.Init(mGLiveSource, "MG DeckLink Sink");
                     // Start rendering
-                    iDeckLinlSink.Start(1);
+                    iDeckLinkSink.Start(1);
                 }
             }
             catch (Exception ex)
@@ -514,7 +512,7 @@ namespace LiveSource_WPF
         // Stop: Decklink rendering
         private void buttonStopOutputToDL_Click(object sender, RoutedEventArgs e)
         {
-            iDeckLinlSink.Close();
+            iDeckLinkSink.Close();
         }
 
         /// <summary>
@@ -527,7 +525,7 @@ namespace LiveSource_WPF
             // Both objects are closed on exit so the devices are released when the window goes
             // away.
             mGLiveSource.Close();
-            iDeckLinlSink.Close();
+            iDeckLinkSink.Close();
         }
 
         /// <summary>
