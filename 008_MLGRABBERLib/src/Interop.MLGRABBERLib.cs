@@ -83,7 +83,7 @@ namespace MLGRABBERLib
         internal IMLGrabberEvents_SinkHelper()
         {
             this.m_dwCookie = 0;
-            this.m_OnSampleDataDelegate = (IMLGrabberEvents_OnSampleDataEventHandler)null;
+            this.m_OnSampleDataDelegate = null;
         }
     }
 
@@ -108,7 +108,7 @@ namespace MLGRABBERLib
             {
                 // Add and remove lock on this provider, so sink list and connection point changes
                 // never interleave.
-                Monitor.Enter((object)this);
+                Monitor.Enter(this);
                 try
                 {
                     // The connection point is looked up lazily on the first subscription, and
@@ -118,22 +118,22 @@ namespace MLGRABBERLib
                         this.Init();
                     }
                     IMLGrabberEvents_SinkHelper imlGrabberEventsSinkHelper = new IMLGrabberEvents_SinkHelper();
-                    int num = 0;
+                    int nCookie = 0;
                     // Advise runs before the delegate is stored, so an event raised in between
                     // sees a null delegate and is dropped by the sink's null check.
-                    this.m_ConnectionPoint.Advise((object)imlGrabberEventsSinkHelper, out num);
-                    imlGrabberEventsSinkHelper.m_dwCookie = num;
+                    this.m_ConnectionPoint.Advise(imlGrabberEventsSinkHelper, out nCookie);
+                    imlGrabberEventsSinkHelper.m_dwCookie = nCookie;
                     imlGrabberEventsSinkHelper.m_OnSampleDataDelegate = value;
-                    this.m_aEventSinkHelpers.Add((object)imlGrabberEventsSinkHelper);
+                    this.m_aEventSinkHelpers.Add(imlGrabberEventsSinkHelper);
                 }
                 finally
                 {
-                    Monitor.Exit((object)this);
+                    Monitor.Exit(this);
                 }
             }
             remove
             {
-                Monitor.Enter((object)this);
+                Monitor.Enter(this);
                 try
                 {
                     // Removing a handler that was never added, or removing after all sinks are
@@ -153,7 +153,7 @@ namespace MLGRABBERLib
                         IMLGrabberEvents_SinkHelper aEventSinkHelper = (IMLGrabberEvents_SinkHelper)this.m_aEventSinkHelpers[index];
                         // Delegate equality compares target and method, so only an equal delegate
                         // removes a sink. If several match, only the first one is removed.
-                        if (aEventSinkHelper.m_OnSampleDataDelegate != null && aEventSinkHelper.m_OnSampleDataDelegate.Equals((object)value))
+                        if (aEventSinkHelper.m_OnSampleDataDelegate != null && aEventSinkHelper.m_OnSampleDataDelegate.Equals(value))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(index);
                             this.m_ConnectionPoint.Unadvise(aEventSinkHelper.m_dwCookie);
@@ -166,7 +166,7 @@ namespace MLGRABBERLib
                             }
                             // Releasing the connection point and nulling the list makes the next
                             // add call Init again and look the connection point up afresh.
-                            Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                             this.m_ConnectionPoint = null;
                             this.m_aEventSinkHelpers = null;
                             break;
@@ -177,7 +177,7 @@ namespace MLGRABBERLib
                 }
                 finally
                 {
-                    Monitor.Exit((object)this);
+                    Monitor.Exit(this);
                 }
             }
         }
@@ -189,7 +189,7 @@ namespace MLGRABBERLib
 
         public void Dispose()
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint != null)
@@ -201,16 +201,16 @@ namespace MLGRABBERLib
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                         }
                     }
-                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                     this.m_ConnectionPoint = null;
                     this.m_aEventSinkHelpers = null;
                 }
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
-            GC.SuppressFinalize((object)this);
+            GC.SuppressFinalize(this);
         }
     }
 }
