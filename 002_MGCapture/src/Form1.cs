@@ -1288,11 +1288,11 @@ namespace MGCapture
                 comboBoxCapFormat.Items.Clear();
                 int iCount = 0;
                 string strValue = "";
-                string strDest = "";
+                string strExt = "";
                 m_objMGCapture.FileFormatGetCount(out iCount);
                 for (int i = 0; i < iCount; i++)
                 {
-                    m_objMGCapture.FileFormatGetName(i, out strValue, out strDest);
+                    m_objMGCapture.FileFormatGetName(i, out strValue, out strExt);
                     comboBoxCapFormat.Items.Add(strValue);
                 }
                 // This must be set before SelectedIndex is changed below, because that change runs

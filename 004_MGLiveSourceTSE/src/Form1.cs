@@ -2506,8 +2506,8 @@ namespace MGLiveSourceTSE
                 m_objMLCharGen.CompositionsGetCount(out nCount);
                 for (int i = 0; i < nCount; i++)
                 {
-                    string sName, sRes;
-                    m_objMLCharGen.CompositionsGetByIndex(i, out sName, out sRes);
+                    string sName, sDescription;
+                    m_objMLCharGen.CompositionsGetByIndex(i, out sName, out sDescription);
                     if (sName == "logo")
                         checkBoxCGLogo.Enabled = true;
                     if (sName == "title")

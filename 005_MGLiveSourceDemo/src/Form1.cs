@@ -3190,8 +3190,8 @@ namespace MGLiveSourceDemo
 				m_objMLCharGen.CompositionsGetCount(out nCount);
 				for(int i=0;i<nCount;i++)
 				{
-					String sName, sPath;
-					m_objMLCharGen.CompositionsGetByIndex(i, out sName, out sPath);
+					String sName, sDescription;
+					m_objMLCharGen.CompositionsGetByIndex(i, out sName, out sDescription);
 					// Each checkbox is enabled only when the loaded configuration holds a
 					// composition with exactly the name the handlers later display.
 					if (sName == "logo") 

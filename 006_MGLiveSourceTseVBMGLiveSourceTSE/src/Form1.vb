@@ -582,12 +582,12 @@ Public Class Form1
             comboVidCodec.Items.Add("<Uncompressed>")
             ' get video codecs
             Try
-                Dim nDevices As Integer = 0
-                m_objTSESink.GetVideoCodecCount(nDevices)
-                For nDev As Integer = 0 To nDevices - 1
-                    Dim sDevName As String = ""
-                    m_objTSESink.GetVideoCodecName(nDev, sDevName)
-                    comboVidCodec.Items.Add(sDevName)
+                Dim nCodecs As Integer = 0
+                m_objTSESink.GetVideoCodecCount(nCodecs)
+                For nCodec As Integer = 0 To nCodecs - 1
+                    Dim sCodecName As String = ""
+                    m_objTSESink.GetVideoCodecName(nCodec, sCodecName)
+                    comboVidCodec.Items.Add(sCodecName)
                 Next
 
                 If comboVidCodec.Items.Count > 0 Then
@@ -1057,8 +1057,8 @@ Public Class Form1
             m_objMLCharGen.CompositionsGetCount(nCount)
             For nComp As Integer = 0 To nCount - 1
                 Dim sName As String
-                Dim sID As String
-                m_objMLCharGen.CompositionsGetByIndex(nComp, sName, sID)
+                Dim sDescription As String
+                m_objMLCharGen.CompositionsGetByIndex(nComp, sName, sDescription)
 
                 ' Names are compared exactly and case-sensitively. They must match the names
                 ' passed to CompositionsDisplay in the handlers below.

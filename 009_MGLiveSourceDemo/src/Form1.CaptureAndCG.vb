@@ -207,13 +207,14 @@ Partial Public Class Form1
 				comboBoxCapFormat.Items.Clear()
 				Dim nCount As Integer = 0
 				Dim bstrCodecName As String = ""
+				Dim bstrFormatName As String = ""
 				Dim bstrExt As String = ""
 				m_objMGCapture.FileFormatGetCount(nCount)
 				For nIndex As Integer = 0 To nCount - 1
-					' Only the extension is listed. comboBoxCapFormat_SelectedIndexChanged passes
+					' Only the format name is listed. comboBoxCapFormat_SelectedIndexChanged passes
 					' that same string to FileFormatSet.
-					m_objMGCapture.FileFormatGetName(nIndex, bstrExt, bstrCodecName)
-					comboBoxCapFormat.Items.Add(bstrExt)
+					m_objMGCapture.FileFormatGetName(nIndex, bstrFormatName, bstrExt)
+					comboBoxCapFormat.Items.Add(bstrFormatName)
 
 				Next
 				If comboBoxCapFormat.Items.Count <> 0 Then
@@ -601,25 +602,25 @@ Partial Public Class Form1
             checkBoxCGNews.Enabled = False
             buttonCGShowBanner.Enabled = False
             Dim nCount As Integer = 0
-            Dim sType As String = ""
             Dim sName As String = ""
+            Dim sDescription As String = ""
 
             m_objMLCharGen.CompositionsGetCount(nCount)
             For nIndex As Integer = 0 To nCount - 1
-                m_objMLCharGen.CompositionsGetByIndex(nIndex, sType, sName)
-                If sType = "logo" Then
+                m_objMLCharGen.CompositionsGetByIndex(nIndex, sName, sDescription)
+                If sName = "logo" Then
                     checkBoxCGLogo.Enabled = True
                 End If
-                If sType = "title" Then
+                If sName = "title" Then
                     checkBoxCGTitle.Enabled = True
                 End If
-                If sType = "news" Then
+                If sName = "news" Then
                     checkBoxCGNews.Enabled = True
                 End If
-                If sType = "stocks-n-weather" Then
+                If sName = "stocks-n-weather" Then
                     checkBoxCGStocks.Enabled = True
                 End If
-                If sType = "banner" Then
+                If sName = "banner" Then
                     buttonCGShowBanner.Enabled = True
                 End If
             Next

@@ -286,17 +286,17 @@ Partial Public Class FormMain
             Catch ex As Exception
             End Try
 
-            Dim sIn As String
-            sIn = DBL2String(fStop)
+            Dim sOut As String
+            sOut = DBL2String(fStop)
             ' When the out point is before the in point, the clip length is shown in
             ' parentheses. When they are equal, the range shows "N.A.".
             If fStop < fStart Then
-                sIn = "(" + DBL2String(fLength) + ")"
+                sOut = "(" + DBL2String(fLength) + ")"
             ElseIf fStop = fStart Then
-                sIn = "N.A."
+                sOut = "N.A."
             End If
 
-            labelFile.Text = sFName + " [" + DBL2String(fStart) + "-" + sIn + "]"
+            labelFile.Text = sFName + " [" + DBL2String(fStart) + "-" + sOut + "]"
             For i As Integer = 0 To (listFiles.Items.Count - 1)
                 If CInt(Fix(listFiles.Items(i).Tag)) <> nFile Then
                     listFiles.Items(i).ImageIndex = -1
@@ -628,9 +628,9 @@ Partial Public Class FormMain
             Dim count As Integer = 0
             m_objMLCharGen.CompositionsGetCount(count)
             For i As Integer = 0 To count - 1
-                Dim camera As String
+                Dim sDescription As String
                 Dim name As String
-                m_objMLCharGen.CompositionsGetByIndex(i, name, camera)
+                m_objMLCharGen.CompositionsGetByIndex(i, name, sDescription)
                 ' Names must match exactly, including case.
                 If name = "logo" Then
                     checkBoxCGLogo.Enabled = True
