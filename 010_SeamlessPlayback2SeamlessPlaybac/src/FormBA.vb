@@ -48,9 +48,9 @@ Partial Public Class FormBA
     Private Sub GetBreaksOrSchedule()
         Try
             Dim cnt As Integer = 0
-            Dim version As Double = 0
-            Dim dwTimeIn As Integer = 0
-            Dim duration As Double = 0
+            Dim dblTime As Double = 0
+            Dim nRepeat As Integer = 0
+            Dim dblInterval As Double = 0
 
             Dim eventType As String = String.Empty
             Dim eventParam As String = String.Empty
@@ -69,7 +69,7 @@ Partial Public Class FormBA
                 Try
                     m_objPlayout.BreaksGetCount(nIndex, cnt)
                     For i As Integer = 0 To cnt - 1
-                        m_objPlayout.BreaksGet(nIndex, i, version, dwTimeIn, duration, eventType, eventParam)
+                        m_objPlayout.BreaksGet(nIndex, i, dblTime, nRepeat, dblInterval, eventType, eventParam)
                         ' For "break" events a numeric parameter is a playlist file index, and its
                         ' name fills the fifth column. Any other event leaves that column blank.
                         If eventType = "break" AndAlso Integer.TryParse(eventParam, nFileIndex) Then
@@ -77,16 +77,16 @@ Partial Public Class FormBA
                             ' Values must follow the column order built in
                             ' UpdateControlsBreaksOrSchedule. Breaks rows have five cells and
                             ' schedule rows have four.
-                            dataGridBreacs.Rows.Add(version, duration, eventType, eventParam, strFileName)
+                            dataGridBreacs.Rows.Add(dblTime, dblInterval, eventType, eventParam, strFileName)
                         Else
-                            dataGridBreacs.Rows.Add(version, duration, eventType, eventParam, "")
+                            dataGridBreacs.Rows.Add(dblTime, dblInterval, eventType, eventParam, "")
                         End If
                     Next
                 Catch
                 End Try
             Else
                 ' SCHEDULE MODE
-                Dim lTime As Integer = 0
+                Dim nScheduleCount As Integer = 0
                 Dim mgTimeNext As MG_DATETIME
 
                 m_breaksMode = False
@@ -95,14 +95,14 @@ Partial Public Class FormBA
                 UpdateControlsBreaksOrSchedule()
                 ' This call is outside the inner Try, so if it fails the grid stays empty under
                 ' the schedule columns.
-                m_objPlayout.ScheduleGetCount(lTime)
+                m_objPlayout.ScheduleGetCount(nScheduleCount)
                 ' for looping through the schedule to get the schedule date and time
                 Try
-                    For i As Integer = 0 To lTime - 1
-                        m_objPlayout.ScheduleGet(i, mgTimeNext, dwTimeIn, duration, eventType, eventParam)
+                    For i As Integer = 0 To nScheduleCount - 1
+                        m_objPlayout.ScheduleGet(i, mgTimeNext, nRepeat, dblInterval, eventType, eventParam)
                         ' Parts are not zero-padded, for example 9:5:0. Str2MGTime reads this text
                         ' back on save.
-                        dataGridBreacs.Rows.Add(String.Format("{0}:{1}:{2}", mgTimeNext.nHour, mgTimeNext.nMinute, mgTimeNext.nSecond), duration, eventType, eventParam)
+                        dataGridBreacs.Rows.Add(String.Format("{0}:{1}:{2}", mgTimeNext.nHour, mgTimeNext.nMinute, mgTimeNext.nSecond), dblInterval, eventType, eventParam)
                     Next
                 Catch
                 End Try
@@ -398,11 +398,11 @@ Partial Public Class FormBA
                     ' into the outer handler, leaving later rows unadded and the grid not
                     ' refreshed.
                     Dim mgTimeNext As MG_DATETIME = Str2MGTime(row.Cells(0).Value.ToString())
-                    Dim duration As Double = 0
-                    Double.TryParse(row.Cells(1).Value.ToString(), duration)
+                    Dim dblInterval As Double = 0
+                    Double.TryParse(row.Cells(1).Value.ToString(), dblInterval)
 
                     Try
-                        m_objPlayout.ScheduleAdd(mgTimeNext, 0, duration, row.Cells(2).Value.ToString(), row.Cells(3).Value.ToString())
+                        m_objPlayout.ScheduleAdd(mgTimeNext, 0, dblInterval, row.Cells(2).Value.ToString(), row.Cells(3).Value.ToString())
                     Catch ex As Exception
                         MessageBox.Show("Failed to update schedule: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     End Try

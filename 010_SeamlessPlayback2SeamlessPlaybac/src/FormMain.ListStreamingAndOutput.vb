@@ -25,14 +25,14 @@ Partial Public Class FormMain
         If (listFiles.SelectedItems.Count > 0) Then
             Dim dInPoint As Double = 0
             Dim dOutPoint As Double = 0
-            Dim dCurPos As Double = 0
+            Dim dDuration As Double = 0
             Dim nType As Integer = 0
             Dim sImageKey As String = ""
             Try
                 ' Tag holds the file's playlist index. The target file is the one whose in/out
                 ' points GetInOut reads.
                 m_objPlayout.SetTargetFile(Fix(listFiles.SelectedItems(0).Tag))
-                m_objPlayout.GetInOut(dInPoint, dOutPoint, dCurPos, nType)
+                m_objPlayout.GetInOut(dInPoint, dOutPoint, dDuration, nType)
                 m_objPlayout.GetFileName(Fix(listFiles.SelectedItems(0).Tag), sImageKey)
             Catch ex As Exception
             End Try
@@ -379,10 +379,10 @@ Partial Public Class FormMain
                 Dim pTimecode As New MLCAPTUREASFLib.MG_TIMECODE
                 pTimecode.nHours = -1
                 m_objASFCapture.SetStartTimecode(pTimecode)
-                Dim pPPub As New MLCAPTUREASFLib.PUBLISH_PROPS
-                pPPub.bHTTPStreaming = 1
-                pPPub.nHTTPPort = CInt(Fix(numericPort.Value))
-                m_objASFCapture.SetPublishProps(pPPub)
+                Dim publishProps As New MLCAPTUREASFLib.PUBLISH_PROPS
+                publishProps.bHTTPStreaming = 1
+                publishProps.nHTTPPort = CInt(Fix(numericPort.Value))
+                m_objASFCapture.SetPublishProps(publishProps)
 
                 m_objASFCapture.Init(m_objPlayout, "MG ASF Capture")
                 m_objASFCapture.Start(0)

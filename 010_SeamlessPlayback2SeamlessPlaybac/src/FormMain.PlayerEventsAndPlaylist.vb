@@ -580,7 +580,7 @@ Partial Public Class FormMain
                 m_objPlayout.SetInOut(lStart / 10000000, lStop / 10000000, 0)
             End If
 
-            ' new: update the list
+            ' update the list
             Dim lvItem As ListViewItem = listFiles.Items.Add("")
             UpdateListItem(lvItem, nIndex)
             listFiles.Columns(0).Width = -2
@@ -617,7 +617,7 @@ Partial Public Class FormMain
             CloseCapture()
 
             Try
-                ' new: try for debugger
+                ' a failed Init is reported, and the output list is still filled
                 m_objPlayout.Init(New Object(), "Playout C#")
             Catch ex As Exception
                 MessageBox.Show(Me, "Error initialize MediaLooks MG Playout module:" + ChrW(10) + ex.ToString(), "MediaLooks MG Playout Demo")
@@ -628,7 +628,7 @@ Partial Public Class FormMain
             m_objPlayout.EnableVideo(0, Bool2Int(checkPreview.Checked))
 
         Catch ex As Exception
-            ' new: continue even if AddRef and Release were called in construction or destruction of COM object
+            ' continue even if AddRef and Release were called in construction or destruction of COM object
         End Try
     End Sub
 
@@ -637,15 +637,15 @@ Partial Public Class FormMain
             ' Position and duration below are queried with -1 as the target.
             m_objPlayout.SetTargetFile(-1)
 
-            Dim lCurrentPostion As Long = 0
-            m_objPlayout.GetCurrentPosition(lCurrentPostion)
+            Dim lCurrentPosition As Long = 0
+            m_objPlayout.GetCurrentPosition(lCurrentPosition)
 
             Dim lDuration As Long = 0
             m_objPlayout.GetDuration(lDuration)
 
             ' At or past the end, playback restarts from the first item. An empty list, where both
             ' are 0, also takes this path.
-            If (lCurrentPostion >= lDuration) Then
+            If (lCurrentPosition >= lDuration) Then
                 m_objPlayout.SetPlayedFile(0)
             End If
 
