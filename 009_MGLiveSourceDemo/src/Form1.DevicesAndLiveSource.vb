@@ -135,7 +135,7 @@ Partial Public Class Form1
             If nDev >= 0 Then
                 comboAudDevice3.SelectedIndex = nDev
             Else
-                ' Same as 109: an unmatched third audio device selects the last entry.
+                ' As for the second device, an unmatched third audio device selects the last entry.
                 comboAudDevice3.SelectedIndex = comboAudDevice3.Items.Count - 1
             End If
         End If
@@ -187,7 +187,7 @@ Partial Public Class Form1
         If comboFormatVid.Items.Count > 0 Then
             ' The custom entry is added only when the device reports at least one format, and
             ' always last, so every other index still equals the device's own format index.
-            ' SetFormat at 278 and SelectedIndex at 184 rely on that.
+            ' SetFormat in InitLiveSource and the SelectedIndex below rely on that.
             comboFormatVid.Items.Add("<Custom Format>")
             comboFormatVid.Enabled = True
             Dim nFormat As Integer = 0
@@ -311,7 +311,7 @@ Partial Public Class Form1
             End If
         Catch ex As Exception
             ' A video device failure aborts initialization, and so does a primary audio failure
-            ' (298). Failures of the second and third audio devices at 306 and 314 are only
+            ' (below). Failures of the second and third audio devices are only
             ' reported, and initialization continues.
             MessageBox.Show("Error select '" & comboVidDevice.Text & "' video device:" & vbLf & ex.ToString, "MGLiveSource Broadcasting Demo")
             Exit Sub
@@ -375,7 +375,7 @@ Partial Public Class Form1
 
         groupBoxNetwork.Enabled = True
         ' Registration can change only while the source is closed. CloseDevice enables this box
-        ' again at 428.
+        ' again.
         checkRegisterVSources.Enabled = False
         groupBoxCapture.Enabled = True
         buttonStartCap.Enabled = True
@@ -445,7 +445,7 @@ Partial Public Class Form1
 
     Private Sub CloseDevice()
         ' If the live source Close throws, the network group stays disabled, because the re-enable
-        ' at 424 is inside the same Try.
+        ' below is inside the same Try.
         groupBoxNetwork.Enabled = False
 
         Try
@@ -481,7 +481,7 @@ Partial Public Class Form1
 
     Private Sub InitASFCapture()
 
-        ' The network group is re-enabled only at 502. If sink Init fails and exits early, it
+        ' The network group is re-enabled only at the end. If sink Init fails and exits early, it
         ' stays disabled, so streaming cannot be started without a sink.
         groupBoxNetwork.Enabled = False
         Try
@@ -516,7 +516,7 @@ Partial Public Class Form1
                 If nCID >= 0 Then
                     comboVidCodec.SelectedIndex = nCID
                 End If
-                ' The box shows the bitrate in units of 1024, the reverse of the scaling at 559.
+                ' The box shows the bitrate in units of 1024, the reverse of the scaling in buttonStart_Click.
                 ' For example, nBitrate 524288 shows as 512.
                 numericBitrate.Value = Fix(pW.nBitrate) / 1024
             Catch ex As Exception
@@ -558,7 +558,7 @@ Partial Public Class Form1
     Private Sub FillAudioFormatsCodecs()
         comboAudFormat.Items.Clear()
         ' The combo index is passed as the sink's codec index. This holds because comboAudCodec is
-        ' filled in GetWMACodecName order at 479.
+        ' filled in GetWMACodecName order in InitASFCapture.
         Dim nCodec As Integer = comboAudCodec.SelectedIndex
         Dim nCount As Integer = 0
 
@@ -606,7 +606,7 @@ Partial Public Class Form1
         End If
 
         Try
-            ' The sink is closed here and re-initialized at 570 only after ASF and publish
+            ' The sink is closed here and re-initialized below only after ASF and publish
             ' properties are set, then started.
             m_objWMVSink.Close()
             Dim _pp As New PUBLISH_PROPS
