@@ -51,7 +51,7 @@ Partial Public Class FormMain
         lSS = lSS Mod 60
         ' Frames come from the ticks left over within the second, at 25 fps when dblRate is 0.
         ' Example: 4,000,000 leftover ticks * 25 / 10,000,000 gives frame 10.
-        lFrames = Fix((lValue Mod DS_ONESEC) * IIf(Me.m_vidProps.dblRate <> 0, Me.m_vidProps.dblRate, 25) / (1 * 10000000))
+        lFrames = Fix((lValue Mod DS_ONESEC) * IIf(Me.m_vidProps.dblRate <> 0, Me.m_vidProps.dblRate, 25) / DS_ONESEC)
 
         'return the string
         Return lHH.ToString("00") & ":" & lMM.ToString("00") & ":" _

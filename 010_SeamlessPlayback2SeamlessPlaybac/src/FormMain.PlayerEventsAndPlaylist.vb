@@ -235,7 +235,7 @@ Partial Public Class FormMain
                 m_objPlayout.SetTargetFile(nIndex)
                 ' VB "/" always divides as floating point, so 15,000,000 becomes 1.5 and is not
                 ' truncated to 1.
-                m_objPlayout.SetInOut(lStartSet / 10000000, lStopSet / 10000000, 0)
+                m_objPlayout.SetInOut(lStartSet / DS_ONESEC, lStopSet / DS_ONESEC, 0)
             End If
         Catch ex As Exception
             ' Return skips the reset at the end of the method, so the cursor has to be restored
@@ -577,7 +577,7 @@ Partial Public Class FormMain
                 Dim lStop As Long = String2RT(textBoxOut.Text)
 
                 m_objPlayout.SetTargetFile(nIndex)
-                m_objPlayout.SetInOut(lStart / 10000000, lStop / 10000000, 0)
+                m_objPlayout.SetInOut(lStart / DS_ONESEC, lStop / DS_ONESEC, 0)
             End If
 
             ' update the list
@@ -714,7 +714,7 @@ Partial Public Class FormMain
 
             Try
                 m_objPlayout.SetTargetFile(Fix(listFiles.SelectedItems(0).Tag))
-                m_objPlayout.SetInOut(lStart / 10000000, lStop / 10000000, 0)
+                m_objPlayout.SetInOut(lStart / DS_ONESEC, lStop / DS_ONESEC, 0)
 
                 Dim strFile As String
                 m_objPlayout.GetFileName(Fix(listFiles.SelectedItems(0).Tag), strFile)

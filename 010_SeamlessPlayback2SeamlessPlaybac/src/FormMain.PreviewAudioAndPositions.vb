@@ -401,7 +401,7 @@ Partial Public Class FormMain
 
                     ' Positions are in 100 ns units, so dividing by 10,000,000 gives seconds.
                     ' For example, 150,000,000 is 15 s.
-                    Dim llCurPos As Double = llPosInFile / 10000000
+                    Dim llCurPos As Double = llPosInFile / DS_ONESEC
                     m_objPlayout.GetInOut(fStart, fStop, fLength, nLoop)
                     ' An out point of 0 or less means none is set, so the clip length is used
                     ' as the end. An out point past the length stretches the bar to that
@@ -455,8 +455,8 @@ Partial Public Class FormMain
 
                     ' In and out points are converted from seconds to 100 ns units, the same
                     ' units as llPos.
-                    Dim llIn As Long = CLng(fStart * 10000000)
-                    Dim llOut As Long = CLng(fStop * 10000000)
+                    Dim llIn As Long = CLng(fStart * DS_ONESEC)
+                    Dim llOut As Long = CLng(fStop * DS_ONESEC)
                     ' An out point of 0 means none is set, so only a positive out point limits
                     ' the seek. The in point always limits it.
                     If (llOut > 0) Then
