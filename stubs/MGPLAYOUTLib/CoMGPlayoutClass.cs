@@ -143,13 +143,13 @@ namespace MGPLAYOUTLib
         #endregion
 
         #region Playlist
-        /// <summary>Adds a file, tag, mlbridge:// sink or other network address at the end; _nID is its index in the list.</summary>
-        public void AddFile(string _sPath, out int _nID)
+        /// <summary>Adds a file, tag, mlbridge:// sink or other network address at the end; _nIndex is its index in the list.</summary>
+        public void AddFile(string _sPath, out int _nIndex)
         {
             lock (m_csLock)
             {
                 m_arrList.Add(NewEntry(_sPath));
-                _nID = m_arrList.Count - 1;
+                _nIndex = m_arrList.Count - 1;
             }
         }
 
