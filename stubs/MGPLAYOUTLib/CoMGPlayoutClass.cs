@@ -99,6 +99,9 @@ namespace MGPLAYOUTLib
 
         public string Name { get { return m_sName; } }
 
+        /// <summary>Running or paused (not stopped), as a capture fed by the playout sees its source.</summary>
+        public bool IsStarted { get { return m_eState != eMGState.eMGState_Stopped; } }
+
         public void GetInfo(out MGO_INFO _info)
         {
             _info = new MGO_INFO();

@@ -258,7 +258,7 @@ namespace MLCAPTUREASFLib
         }
 
         /// <summary>The state; a running capture whose source was seen running and now reports it has
-        /// stopped (its bool IsStarted, or the eState of its GetInfo named as a stopped state) has completed.</summary>
+        /// stopped (its bool IsStarted) has completed.</summary>
         public void GetInfo(ref MGO_INFO _pInfo)
         {
             if (m_eState == eMGState.MG_ST_RUNNING && m_objSource != null)
@@ -275,22 +275,7 @@ namespace MLCAPTUREASFLib
         static bool? SourceStopped(object _pSource)
         {
             PropertyInfo pi = _pSource.GetType().GetProperty("IsStarted", typeof(bool));
-            if (pi != null)
-                return !(bool)pi.GetValue(_pSource, null);
-            MethodInfo mi = _pSource.GetType().GetMethod("GetInfo");
-            if (mi == null || mi.GetParameters().Length != 1 || !mi.GetParameters()[0].ParameterType.IsByRef)
-                return null;
-            object[] arrArgs = { null };
-            mi.Invoke(_pSource, arrArgs);
-            FieldInfo fi = arrArgs[0] == null ? null : arrArgs[0].GetType().GetField("eState");
-            if (fi == null || !fi.FieldType.IsEnum)
-                return null;
-            object state = fi.GetValue(arrArgs[0]);
-            long nState = Convert.ToInt64(state);
-            foreach (string sName in Enum.GetNames(fi.FieldType))
-                if (Convert.ToInt64(Enum.Parse(fi.FieldType, sName)) == nState && sName.IndexOf("stop", StringComparison.OrdinalIgnoreCase) >= 0)
-                    return true;
-            return false;
+            return pi == null ? (bool?)null : !(bool)pi.GetValue(_pSource, null);
         }
 
         // ---- what the object was told, read back ----
