@@ -85,6 +85,13 @@ Partial Public Class FormMain
         ' 0.2 / 0.04 that lands just under 5 still gives frame 5. Example: 3725.2 s at 25 fps
         ' gives "01:02:05:05".
         lFrames = CLng(Fix(System.Math.Round((dblValue - lTotal) / dblFrame)))
+        If lFrames >= System.Math.Round(1 / dblFrame) Then
+            lFrames = 0
+            lTotal += 1
+            lHH = lTotal \ 3600
+            lMM = (lTotal Mod 3600) \ 60
+            lSS = lTotal Mod 60
+        End If
 
         'return the string
         Return lHH.ToString("00") & ":" & lMM.ToString("00") & ":" _
