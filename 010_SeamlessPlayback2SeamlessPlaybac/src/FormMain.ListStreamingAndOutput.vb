@@ -178,15 +178,21 @@ Partial Public Class FormMain
 
     Private Sub buttonSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonSave.Click
         If saveFileDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            Dim sPlaylist As String = Nothing
+            Try
+                m_objPlayout.SaveList(sPlaylist)
+            Catch ex As Exception
+                MessageBox.Show(Me, _
+                    "Error save playlist to '" + saveFileDialog.FileName + "' file.", _
+                    "AlnoDex Playout Demo")
+                Exit Sub
+            End Try
             Dim sw As New StreamWriter(saveFileDialog.FileName)
             Try
-                Dim sPlaylist As String = Nothing
-                m_objPlayout.SaveList(sPlaylist)
                 sw.Write(sPlaylist)
             Catch ex As Exception
             End Try
-            ' Close is outside the Try, so the file is closed even when SaveList throws. In
-            ' that case it is left empty.
+            ' Close is outside the Try, so the file is closed even when Write throws.
             sw.Close()
         End If
     End Sub
