@@ -8,6 +8,8 @@ Public Partial Class FormTrimmer
     Public m_pMGPlayout As IMGPlayout
     Public m_pMGPlayer As IMGObject
     Public m_dblRate As Double
+    ' Set while controls are filled from the player, so their change events store nothing.
+    Private m_bReading As Boolean
     ''' <summary>
     ''' The number of 100 ns units in one second, the unit IMediaSeeking positions use. SetInOut and
     ''' GetInOut work in seconds.
@@ -109,12 +111,17 @@ Public Partial Class FormTrimmer
             Return "-1"
         End If
         Dim _lValue As Long = Fix(dblValue)
+        Dim dblFrameRate = CheckCondition(m_dblRate > 0, 1 / m_dblRate, 0.04)
+        Dim lFrames As Long = Fix(System.Math.Round((dblValue - _lValue) / dblFrameRate))
+        ' A fraction that rounds up to a whole second carries into the seconds.
+        If lFrames >= CheckCondition(m_dblRate > 0, m_dblRate, 25.0) Then
+            _lValue += 1
+            lFrames = 0
+        End If
         Dim lTot As Long = _lValue
         Dim lHours As Long = lTot \ 3600
         Dim lMinutes As Long = CLng((lTot Mod 3600) \ 60)
         Dim lSeconds As Long = lTot Mod 60
-        Dim dblFrameRate = CheckCondition(m_dblRate > 0, 1 / m_dblRate, 0.04)
-        Dim lFrames As Long = Fix(System.Math.Round((dblValue - _lValue) / dblFrameRate))
         Return lHours.ToString("00") & ":" & lMinutes.ToString("00") & ":" & lSeconds.ToString("00") & ":" & lFrames.ToString("00")
     End Function
 
@@ -657,6 +664,7 @@ Public Partial Class FormTrimmer
             Else
                 Dim _bc As MG_BRIGHT_CONT_PARAM
                 Dim _bstore As Integer = 0
+                m_bReading = True
                 pFile.GetBrightContParam(_bc, _bstore)
                 checkBoxBC.Checked = CheckCondition(_bstore <> 0, True, False)
                 ' Values are truncated with Fix. A value outside a slider's range makes the
@@ -668,6 +676,7 @@ Public Partial Class FormTrimmer
         Catch _ex As Exception
 
         End Try
+        m_bReading = False
     End Sub
 
     Private Sub UpdateColors(bStore As Boolean)
@@ -723,6 +732,7 @@ Public Partial Class FormTrimmer
             Else
                 Dim _rcBorders As tagRECT
                 Dim _bstore As Integer = 0
+                m_bReading = True
                 pFile.GetBorders(_rcBorders, _bstore)
                 ' Border boxes accept 0..1000 and crop boxes -1000..1000. Anything outside these
                 ' ranges makes the assignment throw.
@@ -746,6 +756,7 @@ Public Partial Class FormTrimmer
         Catch _ex As Exception
 
         End Try
+        m_bReading = False
     End Sub
     Private Sub buttonResetBC_Click(sender As Object, e As EventArgs) Handles buttonResetBC.Click
         Try
@@ -783,7 +794,7 @@ Public Partial Class FormTrimmer
     End Sub
 
     Private Sub checkBoxBC_CheckedChanged(sender As Object, e As EventArgs) Handles checkBoxBC.CheckedChanged
-        UpdateBC(True)
+        If Not m_bReading Then UpdateBC(True)
     End Sub
 
     Private Sub trackBarBC_Scroll(sender As Object, e As EventArgs) Handles trackBarGain.Scroll, trackBarBright.Scroll, trackBarContrast.Scroll
@@ -884,14 +895,14 @@ Public Partial Class FormTrimmer
     End Sub
 
     Private Sub checkBoxCrop_CheckedChanged(sender As Object, e As EventArgs) Handles checkBoxCrop.CheckedChanged
-        UpdateCropAndBorders(True)
+        If Not m_bReading Then UpdateCropAndBorders(True)
     End Sub
 
     Private Sub checkBoxBorders_CheckedChanged(sender As Object, e As EventArgs) Handles checkBoxBorders.CheckedChanged
-        UpdateCropAndBorders(True)
+        If Not m_bReading Then UpdateCropAndBorders(True)
     End Sub
 
     Private Sub numericBorderCrop_ValueChanged(sender As Object, e As EventArgs) Handles numericBR.ValueChanged, numericBT.ValueChanged, numericBL.ValueChanged, numericBB.ValueChanged, numericR.ValueChanged, numericT.ValueChanged, numericL.ValueChanged, numericB.ValueChanged
-        UpdateCropAndBorders(True)
+        If Not m_bReading Then UpdateCropAndBorders(True)
     End Sub
 End Class

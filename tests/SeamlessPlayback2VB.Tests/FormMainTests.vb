@@ -73,6 +73,24 @@ Public Class FormMainTests
         Ui.Pump(50)
     End Sub
 
+    ''' <summary>Opens the trimmer on the selected row through its menu and runs fnInside once it shows.</summary>
+    Private Sub InTrimmer(ByVal fnInside As Action(Of Form))
+        Dim timer As New Timer()
+        timer.Interval = 100
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If TypeOf f Is FormTrimmer AndAlso f.Visible Then
+                                           timer.Stop()
+                                           fnInside(f)
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Obj(Of ContextMenuStrip)("contextMenuFile").Items("trimmerColorsDialogToolStripMenuItem").PerformClick()
+        timer.Stop()
+    End Sub
+
     Private Function State() As MGPLAYOUTLib.eMGState
         Dim info As MGPLAYOUTLib.MGO_INFO
         Playout.GetInfo(info)
@@ -407,26 +425,40 @@ Public Class FormMainTests
     Public Sub TrimmerBAPreviewAndCGForms_OpenFromFormMain()
         AddClips("clip1.mpg")
         SelectRow(0)
-        Dim timer As New Timer()
-        timer.Interval = 100
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If TypeOf f Is FormTrimmer AndAlso f.Visible Then
-                                           timer.Stop()
-                                           Ui.Find(Of TextBox)(f, "textBoxIn").Text = "00:00:00:10"
-                                           Ui.Find(Of Button)(f, "buttonApply").PerformClick()
-                                           Exit For
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Obj(Of ContextMenuStrip)("contextMenuFile").Items("trimmerColorsDialogToolStripMenuItem").PerformClick()
-        timer.Stop()
+        InTrimmer(Sub(f)
+                      Ui.Find(Of TextBox)(f, "textBoxIn").Text = "00:00:00:10"
+                      Ui.Find(Of CheckBox)(f, "checkBoxBC").Checked = True
+                      Ui.Find(Of TrackBar)(f, "trackBarBright").Value = 20
+                      Raise(Ui.Find(Of TrackBar)(f, "trackBarBright"), "OnScroll", EventArgs.Empty)
+                      Ui.Find(Of NumericUpDown)(f, "numericL").Value = 4
+                      Ui.Find(Of CheckBox)(f, "checkBoxCrop").Checked = True
+                      Ui.Find(Of NumericUpDown)(f, "numericBT").Value = 2
+                      Ui.Find(Of CheckBox)(f, "checkBoxBorders").Checked = True
+                      Ui.Find(Of Button)(f, "buttonApply").PerformClick()
+                  End Sub)
         Dim dblIn, dblOut, dblLength As Double
         Dim nType As Integer
         Playout.SetTargetFile(0)
         Playout.GetInOut(dblIn, dblOut, dblLength, nType)
         Assert.Equal(0.4, dblIn, 3)
+        ' Controls filled from the stored settings store nothing back while they are filled.
+        InTrimmer(Sub(f)
+                      Ui.Find(Of TrackBar)(f, "trackBarBright").Value = -50
+                      Raise(Ui.Find(Of TrackBar)(f, "trackBarBright"), "OnScroll", EventArgs.Empty)
+                      For Each sBox As String In New String() {"checkBoxBC", "checkBoxCrop", "checkBoxBorders"}
+                          Ui.Find(Of CheckBox)(f, sBox).Checked = False
+                      Next
+                      Ui.Find(Of NumericUpDown)(f, "numericBT").Value = 0
+                      Ui.Find(Of Button)(f, "buttonCancel").PerformClick()
+                  End Sub)
+        Dim nCropLeft As Decimal
+        InTrimmer(Sub(f)
+                      nCropLeft = Ui.Find(Of NumericUpDown)(f, "numericL").Value
+                      Ui.Find(Of Button)(f, "buttonApply").PerformClick()
+                  End Sub)
+        Assert.Equal(4D, nCropLeft)
+        Dim settings As MGPLAYOUTLib.CFileSettings = Ui.Field(Of List(Of MGPLAYOUTLib.CPlaylistEntry))(Playout, "m_arrList")(0).m_settings
+        Assert.Equal(New Object() {0.2, 4, 2}, New Object() {settings.m_bc.dblBrightness, settings.m_rcCrop.left, settings.m_rcBorders.top})
 
         Click("button1")
         Dim ba As FormBA = Obj(Of FormBA)("m_formBA")
