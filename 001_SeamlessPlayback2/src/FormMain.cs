@@ -263,18 +263,23 @@ namespace SeamlessPlayback2
             }
 
             Int64 second = (Int64)dblValue;
-            Int64 hour = second / 3600;
-            Int64 min = (second % 3600) / 60;
-            second = second % 60;
 
             // Frame length in seconds at the output rate, 0.04 (25 fps) when the rate is zero or
             // negative. Unlike RT2String, a negative rate also falls back here.
             double dblFrameTime = m_vidProps.dblRate > 0 ? 1 / m_vidProps.dblRate : 0.04;
 
-            // The fraction is rounded, not truncated, so a value just under the next frame can
-            // give a frame number equal to the rate. Example at 25 fps: 10.98 s gives 0.98 / 0.04
-            // = 24.5, rounded to 24 (banker's rounding), shown as 00:00:10:24.
+            // The fraction is rounded, not truncated. Example at 25 fps: 10.98 s gives 0.98 / 0.04
+            // = 24.5, rounded to 24 (banker's rounding), shown as 00:00:10:24. A fraction that
+            // rounds up to a whole second carries into the seconds.
             Int64 frame = (Int64)System.Math.Round((dblValue - (Int64)dblValue) / dblFrameTime);
+            if (frame >= System.Math.Round(1 / dblFrameTime))
+            {
+                second++;
+                frame = 0;
+            }
+            Int64 hour = second / 3600;
+            Int64 min = (second % 3600) / 60;
+            second = second % 60;
 
             return hour.ToString("00") + ":" + min.ToString("00") + ":" + second.ToString("00") + ":" + frame.ToString("00");
         }

@@ -33,15 +33,17 @@ namespace SeamlessPlayback2
             if (dblValue < 0.0) { return "-1"; }
 
             Int64 nTot = (Int64)dblValue;
-            Int64 nH = nTot / 3600;
-            Int64 nM = (nTot % 3600) / 60;
-            Int64 nS = nTot % 60;
             // Falls back to 0.04 s per frame (25 fps) while m_vidProps.dblRate is zero, as it is
             // before InitPreview has stored the props. Example at 25 fps: 3725.48 s gives 1 h, 2
             // min, 5 s and 0.48 / 0.04 = 12 frames, so "01:02:05:12".
             double dblFrm = 0.04; // 25 fps
             if (m_vidProps.dblRate > 0.0) { dblFrm = 1.0 / (double)m_vidProps.dblRate;  }
             Int64 nF = (Int64)Math.Round((dblValue - (double)nTot)/ dblFrm);
+            // A fraction that rounds up to a whole second carries into the seconds.
+            if (nF >= Math.Round(1.0 / dblFrm)) { nTot++; nF = 0; }
+            Int64 nH = nTot / 3600;
+            Int64 nM = (nTot % 3600) / 60;
+            Int64 nS = nTot % 60;
             return nH.ToString("00") + ":" + nM.ToString("00") + ":" + nS.ToString("00") + ":" + nF.ToString("00");
         }
 		private void FillDeviceList()

@@ -108,12 +108,18 @@ namespace SeamlessPlayback2
             if (dblValue < 0.0)
                 return "-1";
             long QT = (long)dblValue;
+            double dblFrmTime = CheckCondition(m_dblRate > 0.0, 1.0/m_dblRate, 0.04);
+            long QF = (long)Math.Round((dblValue - QT) / dblFrmTime);
+            // A fraction that rounds up to a whole second carries into the seconds.
+            if (QF >= Math.Round(1.0 / dblFrmTime))
+            {
+                QT++;
+                QF = 0;
+            }
 
             long QH = QT / 3600;
             long QM = (QT % 3600) / 60;
             long QS = (QT % 60);
-            double dblFrmTime = CheckCondition(m_dblRate > 0.0, 1.0/m_dblRate, 0.04);
-            long QF = (long)Math.Round((dblValue - QT) / dblFrmTime);
             return QH.ToString("00") + ":" + QM.ToString("00") + ":" + QS.ToString("00") + ":" + QF.ToString("00");
         }
 

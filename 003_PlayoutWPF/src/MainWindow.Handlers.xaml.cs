@@ -392,16 +392,21 @@ namespace Playout_WPF
             // frames, so the result is "01:02:05:15".
             Int64 iValue = (Int64)dblValue;
 
-            Int64 nHours = iValue / 3600;
-            Int64 nMinutes = ((iValue % 3600) / 60);
-            Int64 nSecs = (iValue % 60);
-
             // If no output rate is known, 0.04 s per frame (25 fps) is used.
             double dblTick = m_vidProps.dblRate > 0 ? 1.0 / m_vidProps.dblRate : 0.04;
 
             // Math.Round uses banker's rounding, so an exact half-frame rounds to the even frame
-            // count.
+            // count. A fraction that rounds up to a whole second carries into the seconds.
             Int64 nTicks = (Int64)(Math.Round((dblValue - iValue) / dblTick));
+            if (nTicks >= Math.Round(1.0 / dblTick))
+            {
+                iValue++;
+                nTicks = 0;
+            }
+
+            Int64 nHours = iValue / 3600;
+            Int64 nMinutes = ((iValue % 3600) / 60);
+            Int64 nSecs = (iValue % 60);
 
             return nHours.ToString("00") + ":" + nMinutes.ToString("00") + ":" + nSecs.ToString("00") + ":" + nTicks.ToString("00");
         }
