@@ -701,15 +701,20 @@ namespace SeamlessPlayback2
         {
 			if (saveFileDialog.ShowDialog(this) == DialogResult.OK)
 			{
+				string strText = "";
+				try
+				{
+					m_objPlayout.SaveList(out strText);
+				}
+				catch (Exception ex) {MessageBox.Show(this, "Error save playlist to '" + saveFileDialog.FileName +
+										 "' file.", "AlnoDex Playout Demo"); return;}
 				StreamWriter sw = new StreamWriter(saveFileDialog.FileName);
 				try
 				{
-					string strText = "";
-					m_objPlayout.SaveList(out strText);
 					sw.Write(strText);
 				}
 				catch(Exception ex) {}
-				// The writer is closed even when SaveList fails, which can leave an empty file.
+				// The writer is closed even when Write fails.
 				sw.Close();
 			}
 		}
