@@ -10,6 +10,8 @@ namespace SeamlessPlayback2
         public MGPLAYOUTLib.IMGPlayout m_pMGPlayout = null;
         public MGPLAYOUTLib.IMGObject m_pMGPlayer = null;
         public double m_dblRate;
+        // Set while controls are filled from the player, so their change events store nothing.
+        private bool m_bReading;
         /// <summary>
         /// Media times are in 100-nanosecond units, so one second is 10,000,000. For example, 2.5 s
         /// is 25,000,000.
@@ -774,6 +776,7 @@ namespace SeamlessPlayback2
                 {
                     MGPLAYOUTLib.MG_BRIGHT_CONT_PARAM BCParam = new MGPLAYOUTLib.MG_BRIGHT_CONT_PARAM();
                     int nUse = 0;
+                    m_bReading = true;
                     pVideo.GetBrightContParam(ref BCParam, ref nUse);
                     checkBoxBC.Checked = CheckCondition(nUse != 0, true, false);
                     // A value outside a slider's range makes the Value assignment throw. The
@@ -786,6 +789,7 @@ namespace SeamlessPlayback2
             catch (Exception)
             {
             }
+            m_bReading = false;
         }
         /// <summary>
         /// Same store/read pattern as UpdateBC. Sliders hold hundredths: levels -100..100 become
@@ -810,6 +814,7 @@ namespace SeamlessPlayback2
                 {
                     MGPLAYOUTLib.MG_COLOR_PARAM Color = new MGPLAYOUTLib.MG_COLOR_PARAM();
                     int nUse = 0;
+                    m_bReading = true;
                     pVideo.GetColorParam(ref Color, ref nUse);
                     checkBoxColor.Checked = CheckCondition(nUse != 0, true, false);
                     trackBarYLevel.Value = (int)(Color.dblYlevel * 100.0);
@@ -822,6 +827,7 @@ namespace SeamlessPlayback2
             catch (Exception)
             {
             }
+            m_bReading = false;
         }
 
         private void UpdateCropAndBorders(bool bStore)
@@ -857,6 +863,7 @@ namespace SeamlessPlayback2
                     // GetBorders fills the border fields (BL, BT, BR, BB) and GetVideoCropping
                     // below fills the crop fields. Each checkbox is derived from
                     // whether its rectangle is nonzero; nUse is not consulted.
+                    m_bReading = true;
                     pVideo.GetBorders(ref Borders, ref nUse);
                     numericBL.Value = Borders.left;
                     numericBT.Value = Borders.top;
@@ -877,6 +884,7 @@ namespace SeamlessPlayback2
             catch (Exception)
             {
             }
+            m_bReading = false;
         }
         private void buttonResetBC_Click(object sender, EventArgs e)
         {
@@ -924,7 +932,8 @@ namespace SeamlessPlayback2
 
         private void checkBoxBC_CheckedChanged(object sender, EventArgs e)
         {
-            UpdateBC(true);
+            if (!m_bReading)
+                UpdateBC(true);
         }
 
         private void trackBarBC_Scroll(object sender, EventArgs e)
@@ -934,7 +943,8 @@ namespace SeamlessPlayback2
 
         private void checkBoxColor_CheckedChanged(object sender, EventArgs e)
         {
-            UpdateColors(true);
+            if (!m_bReading)
+                UpdateColors(true);
         }
 
         private void trackBarColors_Scroll(object sender, EventArgs e)
@@ -1054,17 +1064,20 @@ namespace SeamlessPlayback2
 
         private void checkBoxCrop_CheckedChanged(object sender, EventArgs e)
         {
-            UpdateCropAndBorders(true);
+            if (!m_bReading)
+                UpdateCropAndBorders(true);
         }
 
         private void checkBoxBorders_CheckedChanged(object sender, EventArgs e)
         {
-            UpdateCropAndBorders(true);
+            if (!m_bReading)
+                UpdateCropAndBorders(true);
         }
 
         private void numericBorderCrop_ValueChanged(object sender, EventArgs e)
         {
-            UpdateCropAndBorders(true);
+            if (!m_bReading)
+                UpdateCropAndBorders(true);
         }
 
     }

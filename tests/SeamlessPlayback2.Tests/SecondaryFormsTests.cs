@@ -151,10 +151,24 @@ namespace SeamlessPlayback2.Tests
                 Assert.Equal(20, C<TrackBar>(dlg, "trackBarBright").Value);
                 C<TextBox>(dlg, "textBoxIn").Text = "00:00:00:00";
                 Scroll(C<TrackBar>(dlg, "trackBarBright"), -50);
+                Scroll(C<TrackBar>(dlg, "trackBarYGain"), 150);
+                foreach (string sBox in new[] { "checkBoxBC", "checkBoxColor", "checkBoxCrop", "checkBoxBorders" })
+                    C<CheckBox>(dlg, sBox).Checked = false;
+                C<NumericUpDown>(dlg, "numericBT").Value = 0;
                 Click(dlg, "buttonCancel");
             });
             Assert.Equal(1.0, entry.m_dblIn);
             Assert.Equal(0.2, entry.m_settings.m_bc.dblBrightness);
+
+            // Controls filled from the stored settings store nothing back while they are filled.
+            Modal(dlg, menu.PerformClick, delegate
+            {
+                Assert.Equal(4, C<NumericUpDown>(dlg, "numericL").Value);
+                Click(dlg, "buttonApply");
+            });
+            s = entry.m_settings;
+            Assert.Equal(new[] { 0.2, 1.0 }, new[] { s.m_bc.dblBrightness, s.m_color.dblYGain });
+            Assert.Equal(new[] { 4, 2 }, new[] { s.m_rcCrop.left, s.m_rcBorders.top });
             Assert.Empty(Ui.Messages);
         }
 
