@@ -966,13 +966,13 @@ namespace SeamlessPlayback2
         {
             try
             {
-                double nTransition = (Double)numericEnterTime.Value;
+                double dblTransition = (Double)numericEnterTime.Value;
                 // A negative transition time hides the composition and a positive one shows it,
                 // using the same duration either way.
                 if( !checkBoxCGLogo.Checked )
-                    nTransition *= -1;
+                    dblTransition *= -1;
             
-                m_objMLCharGen.CompositionsDisplay("logo","", nTransition, 0, (Double)numericEnterTime.Value );
+                m_objMLCharGen.CompositionsDisplay("logo","", dblTransition, 0, (Double)numericEnterTime.Value );
             }
             catch(System.Exception)
             {
@@ -985,19 +985,19 @@ namespace SeamlessPlayback2
         {
             try
             {
-                double nTransition = (Double)numericEnterTime.Value;
+                double dblTransition = (Double)numericEnterTime.Value;
                 if( !checkBoxCGTitle.Checked )
-                    nTransition *= -1;
+                    dblTransition *= -1;
             
-                string filter = textBoxTitle.Text;
-                if(filter != "" )
+                string sParams = textBoxTitle.Text;
+                if(sParams != "" )
 				{
 					// The title text is inserted between single quotes unescaped, so a quote
-					// inside it changes the filter.
-					filter = "title::text='" + filter + "'";
+					// inside it changes the parameters.
+					sParams = "title::text='" + sParams + "'";
                 }
 
-                m_objMLCharGen.CompositionsDisplay("title", filter, nTransition, 0, (Double)numericEnterTime.Value );
+                m_objMLCharGen.CompositionsDisplay("title", sParams, dblTransition, 0, (Double)numericEnterTime.Value );
 
             }
             catch(System.Exception)
@@ -1010,11 +1010,11 @@ namespace SeamlessPlayback2
         {
             try
             {
-                double nTransition = (Double)numericEnterTime.Value;
+                double dblTransition = (Double)numericEnterTime.Value;
                 if( !checkBoxCGStocks.Checked )
-                    nTransition *= -1;
+                    dblTransition *= -1;
             
-                m_objMLCharGen.CompositionsDisplay("stocks-n-weather","", nTransition, 0, (Double)numericEnterTime.Value );
+                m_objMLCharGen.CompositionsDisplay("stocks-n-weather","", dblTransition, 0, (Double)numericEnterTime.Value );
             }
             catch(System.Exception)
             {
@@ -1027,11 +1027,11 @@ namespace SeamlessPlayback2
         {
             try
             {
-                double nTransition = (Double)numericEnterTime.Value;
+                double dblTransition = (Double)numericEnterTime.Value;
                 if( !checkBoxCGNews.Checked )
-                    nTransition *= -1;
+                    dblTransition *= -1;
             
-                m_objMLCharGen.CompositionsDisplay("news","", nTransition, 0, (Double)numericEnterTime.Value );
+                m_objMLCharGen.CompositionsDisplay("news","", dblTransition, 0, (Double)numericEnterTime.Value );
             }
             catch(System.Exception)
             {
@@ -1051,8 +1051,8 @@ namespace SeamlessPlayback2
                 content = content.Replace("\r", "");
                 content = content.Replace("\t", "<tab/>");
 
-                string filter = "banner-title::text='"+ textBoxBannerTitle.Text + "' banner-content::text='" + content +"'";
-                m_objMLCharGen.CompositionsDisplay("banner", filter, (Double)numericEnterTime.Value, (Double)numericShowTime.Value, (Double)numericEnterTime.Value );
+                string sParams = "banner-title::text='"+ textBoxBannerTitle.Text + "' banner-content::text='" + content +"'";
+                m_objMLCharGen.CompositionsDisplay("banner", sParams, (Double)numericEnterTime.Value, (Double)numericShowTime.Value, (Double)numericEnterTime.Value );
             }
             catch(System.Exception)
             {}
