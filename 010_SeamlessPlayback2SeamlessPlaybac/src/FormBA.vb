@@ -367,13 +367,13 @@ Partial Public Class FormBA
                     ' TryParse uses the current culture, so the decimal separator follows the
                     ' machine's regional settings.
                     Double.TryParse(row.Cells(0).Value.ToString(), timeIn)
-                    Dim dwDuration As Double = 0
-                    Double.TryParse(row.Cells(1).Value.ToString(), dwDuration)
+                    Dim dblDuration As Double = 0
+                    Double.TryParse(row.Cells(1).Value.ToString(), dblDuration)
                     ' Rows whose time is 0 or does not parse are not re-added, so they vanish on
                     ' the refresh below.
                     If Not timeIn = 0 Then
                         Try
-                            m_objPlayout.BreaksAdd(nIndex, timeIn, 0, dwDuration, row.Cells(2).Value.ToString(), row.Cells(3).Value.ToString())
+                            m_objPlayout.BreaksAdd(nIndex, timeIn, 0, dblDuration, row.Cells(2).Value.ToString(), row.Cells(3).Value.ToString())
                         Catch ex As Exception
                             MessageBox.Show("Failed to update breaks: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                         End Try

@@ -82,16 +82,16 @@ Partial Public Class FormMain
     Private Sub checkBoxCGLogo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checkBoxCGLogo.Click
         Try
 
-            Dim dwEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
+            Dim dblEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
             If Not checkBoxCGLogo.Checked Then
                 ' The sign carries the checkbox state while the size stays the enter time, for
                 ' example 0.5 checked gives 0.5 and unchecked gives -0.5.
-                dwEnterTime = -dwEnterTime
+                dblEnterTime = -dblEnterTime
             End If
 
             ' The fourth argument is 0.0 here, while the banner passes numericShowTime in this
             ' place.
-            m_objMLCharGen.CompositionsDisplay("logo", "", dwEnterTime, 0.0, Convert.ToDouble(numericEnterTime.Value))
+            m_objMLCharGen.CompositionsDisplay("logo", "", dblEnterTime, 0.0, Convert.ToDouble(numericEnterTime.Value))
         Catch ex As Exception
             ' Any failure disables the checkbox, and nothing in this class enables it again.
             checkBoxCGLogo.Enabled = False
@@ -99,16 +99,16 @@ Partial Public Class FormMain
     End Sub
     Private Sub checkBoxCGTitle_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checkBoxCGTitle.Click
         Try
-            Dim dwEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
+            Dim dblEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
             If Not checkBoxCGTitle.Checked Then
-                dwEnterTime = -dwEnterTime
+                dblEnterTime = -dblEnterTime
             End If
             Dim pszTitle As String = textBoxTitle.Text
             ' An empty title sends empty data; otherwise "News" becomes title::text='News'.
             If (Not pszTitle = "") Then
                 pszTitle = "title::text='" & pszTitle & "'"
             End If
-            m_objMLCharGen.CompositionsDisplay("title", pszTitle, dwEnterTime, 0.0, Convert.ToDouble(numericEnterTime.Value))
+            m_objMLCharGen.CompositionsDisplay("title", pszTitle, dblEnterTime, 0.0, Convert.ToDouble(numericEnterTime.Value))
         Catch ex As Exception
             checkBoxCGTitle.Enabled = False
         End Try
@@ -117,12 +117,12 @@ Partial Public Class FormMain
     Private Sub checkBoxCGStocks_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checkBoxCGStocks.Click
         Try
 
-            Dim dwEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
+            Dim dblEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
             If Not checkBoxCGStocks.Checked Then
-                dwEnterTime = -dwEnterTime
+                dblEnterTime = -dblEnterTime
             End If
 
-            m_objMLCharGen.CompositionsDisplay("stocks-n-weather", "", dwEnterTime, 0.0, Convert.ToDouble(numericEnterTime.Value))
+            m_objMLCharGen.CompositionsDisplay("stocks-n-weather", "", dblEnterTime, 0.0, Convert.ToDouble(numericEnterTime.Value))
         Catch ex As Exception
             checkBoxCGStocks.Enabled = False
         End Try
@@ -131,12 +131,12 @@ Partial Public Class FormMain
     Private Sub checkBoxCGNews_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checkBoxCGNews.Click
         Try
 
-            Dim dwEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
+            Dim dblEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
             If Not checkBoxCGNews.Checked Then
-                dwEnterTime = -dwEnterTime
+                dblEnterTime = -dblEnterTime
             End If
 
-            m_objMLCharGen.CompositionsDisplay("news", "", dwEnterTime, 0.0, Convert.ToDouble(numericEnterTime.Value))
+            m_objMLCharGen.CompositionsDisplay("news", "", dblEnterTime, 0.0, Convert.ToDouble(numericEnterTime.Value))
         Catch ex As Exception
             checkBoxCGNews.Enabled = False
         End Try
@@ -175,18 +175,18 @@ Partial Public Class FormMain
         If (dlgOpen.ShowDialog(Me) = DialogResult.OK) Then
             Try
 
-                Dim dwEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
+                Dim dblEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
                 ' Weather belongs to the stocks-n-weather composition, so its sign follows the
                 ' stocks checkbox.
                 If Not checkBoxCGStocks.Checked Then
-                    dwEnterTime = -dwEnterTime
+                    dblEnterTime = -dblEnterTime
                 End If
                 ' The file path itself goes into the data string and is wrapped in single
                 ' quotes.
                 Dim pszTexts As String = "weather::content='" & dlgOpen.FileName & "'"
                 m_objMLCharGen.CompositionsDisplay("stocks-n-weather", _
                                                     pszTexts, _
-                                                    dwEnterTime, 0.0, _
+                                                    dblEnterTime, 0.0, _
                                                     Convert.ToDouble(numericEnterTime.Value))
             Catch ex As Exception
                 checkBoxCGStocks.Enabled = False
@@ -203,14 +203,14 @@ Partial Public Class FormMain
         If (dlgOpen.ShowDialog(Me) = DialogResult.OK) Then
             Try
 
-                Dim dwEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
+                Dim dblEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
                 If Not checkBoxCGStocks.Checked Then
-                    dwEnterTime = -dwEnterTime
+                    dblEnterTime = -dblEnterTime
                 End If
                 Dim pszTexts As String = "stocks::content='" & dlgOpen.FileName & "'"
                 m_objMLCharGen.CompositionsDisplay("stocks-n-weather", _
                                                     pszTexts, _
-                                                    dwEnterTime, 0.0, _
+                                                    dblEnterTime, 0.0, _
                                                     Convert.ToDouble(numericEnterTime.Value))
             Catch ex As Exception
                 checkBoxCGStocks.Enabled = False
@@ -226,14 +226,14 @@ Partial Public Class FormMain
         If (dlgOpen.ShowDialog(Me) = DialogResult.OK) Then
             Try
 
-                Dim dwEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
+                Dim dblEnterTime As Double = Convert.ToDouble(numericEnterTime.Value)
                 If Not checkBoxCGNews.Checked Then
-                    dwEnterTime = -dwEnterTime
+                    dblEnterTime = -dblEnterTime
                 End If
                 Dim pszTexts As String = "news::content='" & dlgOpen.FileName & "'"
                 m_objMLCharGen.CompositionsDisplay("news", _
                                                     pszTexts, _
-                                                    dwEnterTime, 0.0, _
+                                                    dblEnterTime, 0.0, _
                                                     Convert.ToDouble(numericEnterTime.Value))
             Catch ex As Exception
                 checkBoxCGNews.Enabled = False
@@ -285,8 +285,8 @@ Partial Public Class FormMain
             Me.Invoke(New MethodInvoker(Sub() buttonTest.Text = "Stop Test 1"))
             While (1 = 1)
                 m_nTest1 += 1
-                Dim dwRandom1 As New Random
-                Dim nCount As Integer = dwRandom1.Next(1000)
+                Dim objRandom As New Random
+                Dim nCount As Integer = objRandom.Next(1000)
                 Me.Invoke(New MethodInvoker(Sub()
                                                 labelTest.BackColor = IIf(nCount > 500, Color.FromArgb(192, 0, 0), Color.Red)
                                                 labelTest.Text = "TEST 1 - " & m_nTest1.ToString("0000")
@@ -294,10 +294,10 @@ Partial Public Class FormMain
 
                 Dim dwFilesCount As Integer = 0
                 m_objPlayout.GetFileCount(dwFilesCount)
-                Dim dwFileRand As New Random
+                Dim objFileRandom As New Random
                 ' Random.Next(n) returns 0 to n-1, so dwFile is always a valid index when the
                 ' list is not empty.
-                Dim dwFile As Integer = dwFileRand.Next(dwFilesCount)
+                Dim dwFile As Integer = objFileRandom.Next(dwFilesCount)
                 m_objPlayout.SetPlayedFile(dwFile)
 
                 If (nCount > 500) Then
@@ -373,8 +373,8 @@ Partial Public Class FormMain
             Me.Invoke(New MethodInvoker(Sub() buttonTest2.Text = "Stop Test 2"))
             While (1 = 1)
                 m_nTest2 += 1
-                Dim dwRandom1 As New Random
-                Dim nCount As Integer = dwRandom1.Next(5000)
+                Dim objRandom As New Random
+                Dim nCount As Integer = objRandom.Next(5000)
                 ' The counter keeps growing and is wrapped here before use. With 3 files the
                 ' order is 1, 2, 0, 1 and so on.
                 m_nCurFile = m_nCurFile Mod (m_arrFiles.GetLength(0))

@@ -254,9 +254,9 @@ Partial Public Class FormMain
     ''' because its index may have moved.
     ''' </summary>
     Private Sub UpdateOutput()
-        Dim nCheckOutputState As Boolean
+        Dim bCheckOutputState As Boolean
         ' This is read before the list is rebuilt so the output can be turned back on afterwards.
-        nCheckOutputState = checkOutput.Checked
+        bCheckOutputState = checkOutput.Checked
 
         ' When comboOutput is empty this placeholder keeps an empty name, so the reselection below
         ' is skipped.
@@ -276,7 +276,7 @@ Partial Public Class FormMain
 
             If nNewIndex <> -1 Then
                 comboOutput.SelectedIndex = nNewIndex
-                If nCheckOutputState Then
+                If bCheckOutputState Then
                     checkOutput.Checked = True
                     UpdateOutputDevice()
                 End If
