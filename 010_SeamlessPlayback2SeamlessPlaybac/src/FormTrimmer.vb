@@ -88,7 +88,7 @@ Public Partial Class FormTrimmer
         If lValue < 0 Then
             Return "-1"
         End If
-        Dim lTotSec As Long = lValue \ 10000000
+        Dim lTotSec As Long = lValue \ DS_ONESEC
         Dim lHours As Long = lTotSec \ 3600
         Dim lMinutes As Long = CLng((lTotSec Mod 3600) \ 60)
         Dim lSeconds As Long = lTotSec Mod 60
@@ -98,7 +98,7 @@ Public Partial Class FormTrimmer
         If dblFrameRate = 0 Then
             dblFrameRate = 25
         End If
-        Dim lFrames As Long = Fix(((lValue Mod 10000000) * dblFrameRate) / 10000000)
+        Dim lFrames As Long = Fix(((lValue Mod DS_ONESEC) * dblFrameRate) / DS_ONESEC)
         Return lHours.ToString("00") & ":" & lMinutes.ToString("00") & ":" & lSeconds.ToString("00") & ":" & lFrames.ToString("00")
     End Function
 
@@ -185,10 +185,10 @@ Public Partial Class FormTrimmer
         If dblFrameRate = 0 Then
             dblFrameRate = 25
         End If
-        Dim lFrames As Long = Fix(((lValue Mod 10000000) * dblFrameRate) / 10000000)
+        Dim lFrames As Long = Fix(((lValue Mod DS_ONESEC) * dblFrameRate) / DS_ONESEC)
         ' lTot is in seconds and lSec counts frames at dblFrameRate. For "00:01:10:12" at 25 fps
         ' this is 70 * 10000000 + 12 * 10000000 / 25 = 704800000.
-        Dim rtRes As Long = Fix((lTot * 10000000) + (lSec * 10000000 / dblFrameRate))
+        Dim rtRes As Long = Fix((lTot * DS_ONESEC) + (lSec * DS_ONESEC / dblFrameRate))
         ' A leading minus negates the result. The placeholder "--:--:--:--" has no digits, so it
         ' parses as 0.
         If strValue(0) = "-"C Then
@@ -346,7 +346,7 @@ Public Partial Class FormTrimmer
             pFile.GetInOut(dblIn, dblOut, dblDur, nLoop)
             ' Maps the 0..1000 slider onto the longer of Out and duration. At 120 s, a value of
             ' 250 gives 250 * 1200000000 / 1000 = 300000000, which is 30 s.
-            Dim durRT As Long = CLng(Fix(Max(dblOut, dblDur) * 10000000))
+            Dim durRT As Long = CLng(Fix(Max(dblOut, dblDur) * DS_ONESEC))
             Dim posRT As Long = CLng((trackPos.Value * durRT) / trackPos.Maximum)
             textBoxPos.Text = RT2String(posRT)
             ' While the thumb is dragged only the text follows it. The seek happens when capture
@@ -394,7 +394,7 @@ Public Partial Class FormTrimmer
                 Dim dblDur As Double = 0
                 Dim nLoop As Integer = 0
                 pFile.GetInOut(dblIn, dblOut, dblDur, nLoop)
-                Dim durRT As Long = CLng(Fix(Max(dblOut, dblDur) * 10000000))
+                Dim durRT As Long = CLng(Fix(Max(dblOut, dblDur) * DS_ONESEC))
 
                 If durRT > 0 Then
                     trackPos.Value = CInt(Fix((posRT * trackPos.Maximum) / durRT))
@@ -459,7 +459,7 @@ Public Partial Class FormTrimmer
         Try
             Dim pFile As IMGFileSource = CType(m_pMGPlayer, IMGFileSource)
             ' Text boxes hold 100 ns units, and SetInOut takes seconds.
-            pFile.SetInOut(CType(String2RT(textBoxIn.Text), Double) / DS_ONESEC, CType(String2RT(textBoxOut.Text), Double) / DS_ONESEC,
+            pFile.SetInOut(String2RT(textBoxIn.Text) / DS_ONESEC, String2RT(textBoxOut.Text) / DS_ONESEC,
                 Bool2Int(checkBoxLoop.Checked))
             Dim ppos As IMediaSeeking = CType(m_pMGPlayer, IMediaSeeking)
             Dim _lStreamPos As Long = 0
@@ -815,7 +815,7 @@ Public Partial Class FormTrimmer
             ' DialogResult.OK then closes the dialog.
             m_pMGPlayer.Stop()
             Dim pFile As IMGFileSource = CType(m_pMGPlayer, IMGFileSource)
-            pFile.SetInOut(CType(String2RT(textBoxIn.Text), Double) / DS_ONESEC, CType(String2RT(textBoxOut.Text), Double) / DS_ONESEC,
+            pFile.SetInOut(String2RT(textBoxIn.Text) / DS_ONESEC, String2RT(textBoxOut.Text) / DS_ONESEC,
                 Bool2Int(checkBoxLoop.Checked))
         Catch _ex As Exception
 
