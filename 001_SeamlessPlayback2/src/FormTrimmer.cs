@@ -88,17 +88,17 @@ namespace SeamlessPlayback2
         {
             if (lValue < 0)
                 return "-1";
-            long QT = lValue / DS_ONESEC;
+            long lTotal = lValue / DS_ONESEC;
 
-            long QH = QT / 3600;
-            long QM = (QT % 3600) / 60;
-            long QS = (QT % 60);
+            long lHours = lTotal / 3600;
+            long lMinutes = (lTotal % 3600) / 60;
+            long lSeconds = (lTotal % 60);
             double dblFPS = m_dblRate;
             if (dblFPS == 0.0)
                 dblFPS = 25.0;
             // Frames come from the sub-second remainder and are truncated, not rounded.
-            long QF = (long)((lValue % DS_ONESEC) * dblFPS / DS_ONESEC);
-            return QH.ToString("00") + ":" + QM.ToString("00") + ":" + QS.ToString("00") + ":" + QF.ToString("00");
+            long lFrames = (long)((lValue % DS_ONESEC) * dblFPS / DS_ONESEC);
+            return lHours.ToString("00") + ":" + lMinutes.ToString("00") + ":" + lSeconds.ToString("00") + ":" + lFrames.ToString("00");
         }
 
         /// <summary>
@@ -109,20 +109,20 @@ namespace SeamlessPlayback2
         {
             if (dblValue < 0.0)
                 return "-1";
-            long QT = (long)dblValue;
+            long lTotal = (long)dblValue;
             double dblFrmTime = CheckCondition(m_dblRate > 0.0, 1.0/m_dblRate, 0.04);
-            long QF = (long)Math.Round((dblValue - QT) / dblFrmTime);
+            long lFrames = (long)Math.Round((dblValue - lTotal) / dblFrmTime);
             // A fraction that rounds up to a whole second carries into the seconds.
-            if (QF >= Math.Round(1.0 / dblFrmTime))
+            if (lFrames >= Math.Round(1.0 / dblFrmTime))
             {
-                QT++;
-                QF = 0;
+                lTotal++;
+                lFrames = 0;
             }
 
-            long QH = QT / 3600;
-            long QM = (QT % 3600) / 60;
-            long QS = (QT % 60);
-            return QH.ToString("00") + ":" + QM.ToString("00") + ":" + QS.ToString("00") + ":" + QF.ToString("00");
+            long lHours = lTotal / 3600;
+            long lMinutes = (lTotal % 3600) / 60;
+            long lSeconds = (lTotal % 60);
+            return lHours.ToString("00") + ":" + lMinutes.ToString("00") + ":" + lSeconds.ToString("00") + ":" + lFrames.ToString("00");
         }
 
         /// <summary>
@@ -282,9 +282,9 @@ namespace SeamlessPlayback2
                 m_dblRate = mgInfo.dblFPS;
                 m_pMGPlayer.Pause();
                 MGPLAYOUTLib.IMediaSeeking Seeking = m_pMGPlayer as MGPLAYOUTLib.IMediaSeeking;
-                long QT = 0;
-                Seeking.GetCurrentPosition(ref QT);
-                textBoxPos.Text = RT2String(QT);
+                long lPos = 0;
+                Seeking.GetCurrentPosition(ref lPos);
+                textBoxPos.Text = RT2String(lPos);
 
                 MGPLAYOUTLib.IMGFileSource pFileSource = m_pMGPlayer as MGPLAYOUTLib.IMGFileSource;
                 double dblInTime = 0.0, dblOutTime = 0.0, dblDurTime = 0.0;
