@@ -393,22 +393,22 @@ namespace Playout_WPF
             Int64 iValue = (Int64)dblValue;
 
             // If no output rate is known, 0.04 s per frame (25 fps) is used.
-            double dblTick = m_vidProps.dblRate > 0 ? 1.0 / m_vidProps.dblRate : 0.04;
+            double dblFrameTime = m_vidProps.dblRate > 0 ? 1.0 / m_vidProps.dblRate : 0.04;
 
             // Math.Round uses banker's rounding, so an exact half-frame rounds to the even frame
             // count. A fraction that rounds up to a whole second carries into the seconds.
-            Int64 nTicks = (Int64)(Math.Round((dblValue - iValue) / dblTick));
-            if (nTicks >= Math.Round(1.0 / dblTick))
+            Int64 nFrames = (Int64)(Math.Round((dblValue - iValue) / dblFrameTime));
+            if (nFrames >= Math.Round(1.0 / dblFrameTime))
             {
                 iValue++;
-                nTicks = 0;
+                nFrames = 0;
             }
 
             Int64 nHours = iValue / 3600;
             Int64 nMinutes = ((iValue % 3600) / 60);
             Int64 nSecs = (iValue % 60);
 
-            return nHours.ToString("00") + ":" + nMinutes.ToString("00") + ":" + nSecs.ToString("00") + ":" + nTicks.ToString("00");
+            return nHours.ToString("00") + ":" + nMinutes.ToString("00") + ":" + nSecs.ToString("00") + ":" + nFrames.ToString("00");
         }
 
         private void buttonRemove_Click(object sender, RoutedEventArgs e)
