@@ -75,9 +75,6 @@ Partial Public Class FormMain
         Dim lTotal As Long
 
         lTotal = CLng(Fix(dblValue))
-        lHH = lTotal \ 3600
-        lMM = (lTotal Mod 3600) \ 60
-        lSS = lTotal Mod 60
         ' A rate that is not positive falls back to 0.04 s per frame, which is 25 fps.
         dblFrame = IIf(Me.m_vidProps.dblRate > 0, 1 / Me.m_vidProps.dblRate, 0.04)
 
@@ -85,13 +82,14 @@ Partial Public Class FormMain
         ' 0.2 / 0.04 that lands just under 5 still gives frame 5. Example: 3725.2 s at 25 fps
         ' gives "01:02:05:05".
         lFrames = CLng(Fix(System.Math.Round((dblValue - lTotal) / dblFrame)))
+        ' A fraction that rounds up to a whole second carries into the seconds.
         If lFrames >= System.Math.Round(1 / dblFrame) Then
             lFrames = 0
             lTotal += 1
-            lHH = lTotal \ 3600
-            lMM = (lTotal Mod 3600) \ 60
-            lSS = lTotal Mod 60
         End If
+        lHH = lTotal \ 3600
+        lMM = (lTotal Mod 3600) \ 60
+        lSS = lTotal Mod 60
 
         'return the string
         Return lHH.ToString("00") & ":" & lMM.ToString("00") & ":" _
