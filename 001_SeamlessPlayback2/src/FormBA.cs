@@ -298,20 +298,19 @@ namespace SeamlessPlayback2
                 m_objPlayout.BreaksRemove(l_idx, -1);
                 foreach (DataGridViewRow b in dataGridBreacs.Rows)
                 {
-                    // Reads cell 1 and cell 3 without null checks, so an empty interval or param
-                    // cell throws and stops the remaining rows via the outer catch.
+                    // An empty interval or param cell is read as empty text.
                     if ((b.Cells[0].Value != null) && (b.Cells[2].Value != null))
                     {
                         double abs_time = 0;
                         double.TryParse(b.Cells[0].Value.ToString(), out abs_time); double play_time = 0;
-                        double.TryParse(b.Cells[1].Value.ToString(), out play_time);
+                        double.TryParse(Convert.ToString(b.Cells[1].Value), out play_time);
                         // Rows whose time is zero or not a number are skipped; the repeat count is
                         // always sent as 0.
                         if (abs_time != 0)
                         {
                             try
                             {
-                                m_objPlayout.BreaksAdd(l_idx, abs_time, 0, play_time, b.Cells[2].Value.ToString(), b.Cells[3].Value.ToString());
+                                m_objPlayout.BreaksAdd(l_idx, abs_time, 0, play_time, b.Cells[2].Value.ToString(), Convert.ToString(b.Cells[3].Value));
                             }
                             catch (Exception ex)
                             {
@@ -342,11 +341,11 @@ namespace SeamlessPlayback2
                     if ((b.Cells[0].Value != null) && (b.Cells[2].Value != null))
                     {
                         MG_DATETIME time = Str2MGTime(b.Cells[0].Value.ToString());
-                        int repeat_times = 0; int.TryParse(b.Cells[1].Value.ToString(), out repeat_times);
+                        int repeat_times = 0; int.TryParse(Convert.ToString(b.Cells[1].Value), out repeat_times);
                         double play_time = 0; double.TryParse(b.Cells[2].Value.ToString(), out play_time);
                         try
                         {
-                            m_objPlayout.ScheduleAdd(ref time, repeat_times, play_time, b.Cells[3].Value.ToString(), b.Cells[4].Value.ToString());
+                            m_objPlayout.ScheduleAdd(ref time, repeat_times, play_time, Convert.ToString(b.Cells[3].Value), Convert.ToString(b.Cells[4].Value));
                         }
                         catch (Exception ex)
                         {
