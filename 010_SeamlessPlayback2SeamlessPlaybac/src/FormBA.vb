@@ -358,8 +358,9 @@ Partial Public Class FormBA
     Private Sub SetBreacks()
         Try
             Dim nIndex As Integer = getCurrentFile()
-            ' Breaks are rebuilt from the grid: -1 is passed before every row is re-added. If a
-            ' later add fails, only the rows added so far remain.
+            ' Breaks are rebuilt from the grid: -1 is passed before every row is re-added. A row
+            ' the playout refuses is reported and left out; an empty repeat or param cell reads as
+            ' empty text.
             m_objPlayout.BreaksRemove(nIndex, -1)
             For Each row As DataGridViewRow In dataGridBreacs.Rows
                 If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(2).Value Is Nothing Then
@@ -368,12 +369,12 @@ Partial Public Class FormBA
                     ' machine's regional settings.
                     Double.TryParse(row.Cells(0).Value.ToString(), timeIn)
                     Dim dblDuration As Double = 0
-                    Double.TryParse(row.Cells(1).Value.ToString(), dblDuration)
+                    Double.TryParse(Convert.ToString(row.Cells(1).Value), dblDuration)
                     ' Rows whose time is 0 or does not parse are not re-added, so they vanish on
                     ' the refresh below.
                     If Not timeIn = 0 Then
                         Try
-                            m_objPlayout.BreaksAdd(nIndex, timeIn, 0, dblDuration, row.Cells(2).Value.ToString(), row.Cells(3).Value.ToString())
+                            m_objPlayout.BreaksAdd(nIndex, timeIn, 0, dblDuration, row.Cells(2).Value.ToString(), Convert.ToString(row.Cells(3).Value))
                         Catch ex As Exception
                             MessageBox.Show("Failed to update breaks: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                         End Try
@@ -399,10 +400,10 @@ Partial Public Class FormBA
                     ' refreshed.
                     Dim mgTimeNext As MG_DATETIME = Str2MGTime(row.Cells(0).Value.ToString())
                     Dim dblInterval As Double = 0
-                    Double.TryParse(row.Cells(1).Value.ToString(), dblInterval)
+                    Double.TryParse(Convert.ToString(row.Cells(1).Value), dblInterval)
 
                     Try
-                        m_objPlayout.ScheduleAdd(mgTimeNext, 0, dblInterval, row.Cells(2).Value.ToString(), row.Cells(3).Value.ToString())
+                        m_objPlayout.ScheduleAdd(mgTimeNext, 0, dblInterval, row.Cells(2).Value.ToString(), Convert.ToString(row.Cells(3).Value))
                     Catch ex As Exception
                         MessageBox.Show("Failed to update schedule: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     End Try

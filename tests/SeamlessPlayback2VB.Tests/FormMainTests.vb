@@ -463,16 +463,24 @@ Public Class FormMainTests
         Click("button1")
         Dim ba As FormBA = Obj(Of FormBA)("m_formBA")
         Assert.True(ba.Visible)
+        ' Empty repeat and param cells are read as empty; the rows around them stay stored.
+        Dim grid As DataGridView = Ui.Find(Of DataGridView)(ba, "dataGridBreacs")
+        Assert.Equal("Update breaks", Ui.Find(Of Button)(ba, "buttonSetBreacksSch").Text)
+        grid.Rows.Add(1.5, 0, "break", "0")
+        grid.Rows.Add(0.5, Nothing, "break")
+        Ui.Find(Of Button)(ba, "buttonSetBreacksSch").PerformClick()
+        Dim nCount As Integer = 0
+        Playout.BreaksGetCount(0, nCount)
+        Assert.Equal(2, nCount)
         ' With nothing selected the grid is the schedule: times of day, kept in time order.
         Rows(0).Selected = False
         Ui.Pump(50)
-        Dim grid As DataGridView = Ui.Find(Of DataGridView)(ba, "dataGridBreacs")
         grid.Rows.Add("14:30:5", 0, "play", "0")
         grid.Rows.Add("9:5:0", 0, "stop", "0")
+        grid.Rows.Add("20:0:0", Nothing, "play")
         Ui.Find(Of Button)(ba, "buttonSetBreacksSch").PerformClick()
-        Dim nCount As Integer = 0
         Playout.ScheduleGetCount(nCount)
-        Assert.Equal(2, nCount)
+        Assert.Equal(3, nCount)
         Assert.Equal(New Object() {"9:5:0", "14:30:5"}, New Object() {grid.Rows(0).Cells(0).Value, grid.Rows(1).Cells(0).Value})
         Click("buttonSecondPreview")
         Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is SeamlessPlayback2.FormPreview)
