@@ -1533,7 +1533,10 @@ namespace MGCapture
                 {
                     m_objMGCapture.SaveToXMLFile(saveFileConfig.FileName, 0);
                 }
-                catch (Exception) { }
+                catch (Exception ex)
+                {
+                    MessageBox.Show("Error save MG Capture config:\n\n" + ex.ToString(), "MGCapture Demo");
+                }
             }
         }
 

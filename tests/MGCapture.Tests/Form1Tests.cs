@@ -192,6 +192,11 @@ namespace MGCapture.Tests
             Ui.AnswerFile(sConfig);
             Control<Button>("buttonSave").PerformClick();
             Assert.True(File.Exists(sConfig));
+            // A file that can't be written is reported.
+            Ui.AnswerFile(Path.Combine(m_sDir, new string('x', 300) + ".mgc-cfg"));
+            Control<Button>("buttonSave").PerformClick();
+            Assert.StartsWith("Error save MG Capture config", Ui.LastMessage);
+            Ui.Messages.Clear();
 
             Pick("comboBoxCapFormat", "AVI");
             Ui.AnswerFile(sConfig);
