@@ -2212,8 +2212,9 @@ namespace MGLiveSourceDemo
 				{
 					m_objMGLiveSource.SaveConfigToFile(saveFileLive.FileName);
 				}
-				catch(Exception)
+				catch(Exception Exc)
 				{
+					MessageBox.Show("Error save config:\n"+Exc.ToString(), "MGLiveSource Broadcasting Demo");
 				}
 			}
 		}
@@ -2574,6 +2575,9 @@ namespace MGLiveSourceDemo
 				if(openFilePRX.ShowDialog(this) != DialogResult.OK)
 				{
 					checkBoxProfile.Checked = false;
+				}
+				else
+				{
 					comboVidCodec.Enabled = false;
 					comboAudCodec.Enabled = false;
 					comboAudFormat.Enabled = false;

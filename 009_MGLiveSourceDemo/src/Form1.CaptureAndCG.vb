@@ -64,9 +64,10 @@ Partial Public Class Form1
 
         If checkBoxProfile.Checked Then
             If openFilePRX.ShowDialog(Me) <> DialogResult.OK Then
-                ' Unchecking here raises this handler again, and its Else branch runs before the
-                ' lines that follow.
+                ' Unchecking here raises this handler again, and its Else branch enables the codec
+                ' and bitrate controls; a chosen profile disables them.
                 checkBoxProfile.Checked = False
+            Else
                 comboVidCodec.Enabled = False
                 comboAudCodec.Enabled = False
                 comboAudFormat.Enabled = False

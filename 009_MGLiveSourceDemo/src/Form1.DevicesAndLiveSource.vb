@@ -414,7 +414,7 @@ Partial Public Class Form1
             Try
                 m_objMGLiveSource.SaveConfigToFile(saveFileLive.FileName)
             Catch ex As Exception
-
+                MessageBox.Show("Error save config:" & vbLf & ex.ToString, "MGLiveSource Broadcasting Demo")
             End Try
         End If
     End Sub

@@ -120,6 +120,10 @@ namespace MGLiveSourceDemoCS.Tests
             Ui.AnswerFile(sFile);
             Click("buttonSave");
             Assert.True(File.Exists(sFile));
+            // A file that can't be written is reported.
+            Ui.AnswerFile(Path.Combine(m_sDir, new string('x', 300) + ".ml-live"));
+            Click("buttonSave");
+            Assert.StartsWith("Error save config", Ui.LastMessage);
 
             C<ComboBox>("comboVidDevice").SelectedIndex = 0;
             Ui.AnswerFile(sFile);
@@ -167,10 +171,15 @@ namespace MGLiveSourceDemoCS.Tests
             Assert.False(sink.IsStarted);
             Assert.False(C<Label>("labelRec").Visible);
 
+            // A cancelled profile leaves the codec controls on; a chosen one turns them off.
+            C<CheckBox>("checkBoxProfile").Checked = true;
+            Assert.False(C<CheckBox>("checkBoxProfile").Checked);
+            Assert.True(C<ComboBox>("comboVidCodec").Enabled);
             string sProfile = Path.Combine(m_sDir, "live.prx");
             File.WriteAllText(sProfile, "<profile/>");
             Ui.AnswerFile(sProfile);
             C<CheckBox>("checkBoxProfile").Checked = true;
+            Assert.False(C<ComboBox>("comboVidCodec").Enabled);
             Click("buttonStart");
             Assert.True(sink.IsStarted);
             Assert.Equal(sProfile, sink.Props.bsASFProfile);

@@ -144,6 +144,11 @@ Public Class Form1Tests
         Ui.AnswerFile(sFile)
         Click("buttonSave")
         Assert.True(File.Exists(sFile))
+        ' A file that can't be written is reported.
+        Ui.AnswerFile(Path.Combine(Path.GetDirectoryName(sFile), New String("x"c, 300) & ".ml-live"))
+        Click("buttonSave")
+        Assert.StartsWith("Error save config", Ui.LastMessage)
+        Ui.Messages.Clear()
         Ctl(Of ComboBox)("comboVidDevice").SelectedIndex = 0
         Assert.Equal("USB Video Capture", Device(Live, eMGDeviceType.mgVideoCaptureDevice))
 
@@ -191,6 +196,15 @@ Public Class Form1Tests
         Click("buttonStop")
         Assert.False(sink.IsStarted)
         Assert.False(Ctl(Of Label)("labelRec").Visible)
+        ' A cancelled profile leaves the codec controls on; a chosen one turns them off.
+        Ctl(Of CheckBox)("checkBoxProfile").Checked = True
+        Assert.False(Ctl(Of CheckBox)("checkBoxProfile").Checked)
+        Assert.True(Ctl(Of ComboBox)("comboVidCodec").Enabled)
+        Dim sProfile As String = Path.Combine(Path.GetDirectoryName(Ui.DataFile("clip1.mpg")), "live.prx")
+        File.WriteAllText(sProfile, "<profile/>")
+        Ui.AnswerFile(sProfile)
+        Ctl(Of CheckBox)("checkBoxProfile").Checked = True
+        Assert.False(Ctl(Of ComboBox)("comboVidCodec").Enabled)
     End Sub
 
     <Fact>
