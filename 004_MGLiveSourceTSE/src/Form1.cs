@@ -1769,8 +1769,8 @@ namespace MGLiveSourceTSE
 			try
 			{
 				// If the device cannot be set, the selection reverts to whatever device the source
-				// reports as current. Index 0 is a last resort. Changing SelectedIndex re-enters
-				// this handler.
+				// reports as current. Index 0, when the list has one, is a last resort. Changing
+				// SelectedIndex re-enters this handler.
 				m_objMGLiveSource.SetDevice(comboVidDevice.SelectedItem.ToString(), MGLIVESOURCELib.eMGDeviceType.eMGLS_DT_Video);
 			}
             catch
@@ -1785,7 +1785,8 @@ namespace MGLiveSourceTSE
                 }
                 catch
                 {
-                    comboVidDevice.SelectedIndex = 0;
+                    if (comboVidDevice.Items.Count > 0)
+                        comboVidDevice.SelectedIndex = 0;
                 }
             }
 			UpdateInputs();

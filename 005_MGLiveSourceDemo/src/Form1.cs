@@ -2003,14 +2003,15 @@ namespace MGLiveSourceDemo
 				{
 					m_objMGLiveSource.GetDevice(ref sBuff, eMGDeviceType.eMediaVideoSource);
 					// If setting the device fails, the selection is moved back to the device the
-					// source still holds; if even that fails, index 0 is chosen.
+					// source still holds; if even that fails, index 0 is chosen when there is one.
 					int nSel = comboVidDevice.FindStringExact(sBuff);
 					if(nSel >= 0)
 						comboVidDevice.SelectedIndex = nSel;
 				}
 				catch(Exception)
 				{
-					comboVidDevice.SelectedIndex = 0;
+					if(comboVidDevice.Items.Count > 0)
+						comboVidDevice.SelectedIndex = 0;
 				}
 			}
 			UpdateInputs();

@@ -326,14 +326,14 @@ Public Class Form1
             Try
                 ' On failure the combo moves back to the device the source still reports, and that
                 ' assignment raises this handler again. It falls back to the first entry when
-                ' GetDevice also fails.
+                ' GetDevice also fails and the list has one.
                 m_objMGLiveSource.GetDevice(sCurDevice, MGLIVESOURCELib.eMGDeviceType.eMGDeviceType_VFW)
                 Dim nIndex As Integer = comboVidDevice.FindStringExact(sCurDevice)
                 If nIndex >= 0 Then
                     comboVidDevice.SelectedIndex = nIndex
                 End If
             Catch ex_get As Exception
-                comboVidDevice.SelectedIndex = 0
+                If comboVidDevice.Items.Count > 0 Then comboVidDevice.SelectedIndex = 0
             End Try
         End Try
         UpdateInputs()

@@ -254,7 +254,7 @@ Partial Public Class Form1
                 End If
             Catch ex2 As Exception
                 ' This is reached only when GetDevice also fails.
-                comboVidDevice.SelectedIndex = 0
+                If comboVidDevice.Items.Count > 0 Then comboVidDevice.SelectedIndex = 0
             End Try
         End Try
         UpdateInputs()
