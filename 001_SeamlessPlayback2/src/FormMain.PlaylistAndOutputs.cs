@@ -481,6 +481,7 @@ namespace SeamlessPlayback2
 				m_objPlayout.Stop();
 				btPause.Text = "Pause";
 				// Close file level meter
+				if (this.m_fileLevel != null) this.m_fileLevel.Close();
 				this.m_fileLevel = null;
 			}
 			catch(Exception ex) 

@@ -694,7 +694,8 @@ Partial Public Class FormMain
             m_objPlayout.Stop()
             btPause.Text = "Pause"
 
-            ' Clearing m_fileLevel stops OnSampleData from writing levels.
+            ' Closing and clearing m_fileLevel stops OnSampleData from writing levels.
+            If Not (m_fileLevel Is Nothing) Then m_fileLevel.Close()
             m_fileLevel = Nothing
 
         Catch ex As Exception
