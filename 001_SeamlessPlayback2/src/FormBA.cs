@@ -90,9 +90,9 @@ namespace SeamlessPlayback2
                             m_objPlayout.BreaksGet(playlistIndex, i, ref b_nAbsTime, ref b_nRepeatTimes, ref b_nPlayTimeInterval,
                                                    ref b_strEventType, ref b_strEventParam);
                             // For a "break" event the param is a playlist index, e.g. param "3"
-                            // shows the name of file 3; other types or non-numeric params get an
-                            // empty file name.
-                            if ((b_strEventType == "break") && Int32.TryParse(b_strEventParam, out b_fileIndex))
+                            // shows the name of file 3; other types, non-numeric params or an
+                            // index outside the list get an empty file name.
+                            if ((b_strEventType == "break") && Int32.TryParse(b_strEventParam, out b_fileIndex) && b_fileIndex >= 0 && b_fileIndex < m_playlist.Items.Count)
                             {
                                 m_objPlayout.GetFileName(b_fileIndex, out sfilename);
                                 // Column order must match the breaks layout in
@@ -336,16 +336,16 @@ namespace SeamlessPlayback2
                 m_objPlayout.ScheduleRemove(-1);
                 foreach (DataGridViewRow b in dataGridBreacs.Rows)
                 {
-                    // Schedule layout is time, repeats, interval, type, param; cell 2 here is the
-                    // interval, not the event type.
-                    if ((b.Cells[0].Value != null) && (b.Cells[2].Value != null))
+                    // Schedule layout is time, repeats, interval, type, param; a row needs a time
+                    // and an event type.
+                    if ((b.Cells[0].Value != null) && (b.Cells[3].Value != null))
                     {
                         MG_DATETIME time = Str2MGTime(b.Cells[0].Value.ToString());
                         int repeat_times = 0; int.TryParse(Convert.ToString(b.Cells[1].Value), out repeat_times);
-                        double play_time = 0; double.TryParse(b.Cells[2].Value.ToString(), out play_time);
+                        double play_time = 0; double.TryParse(Convert.ToString(b.Cells[2].Value), out play_time);
                         try
                         {
-                            m_objPlayout.ScheduleAdd(ref time, repeat_times, play_time, Convert.ToString(b.Cells[3].Value), Convert.ToString(b.Cells[4].Value));
+                            m_objPlayout.ScheduleAdd(ref time, repeat_times, play_time, b.Cells[3].Value.ToString(), Convert.ToString(b.Cells[4].Value));
                         }
                         catch (Exception ex)
                         {

@@ -191,11 +191,14 @@ namespace SeamlessPlayback2.Tests
             Playout.BreaksGetCount(0, ref nCount);
             Assert.Equal(1, nCount);
             Assert.Equal(new object[] { 1.5, "break", sPath }, new[] { grid.Rows[0].Cells[0].Value, grid.Rows[0].Cells[2].Value, grid.Rows[0].Cells[4].Value });
-            // Empty interval and param cells are read as empty; the rows around them stay stored.
+            // Empty interval and param cells are read as empty, and a break to a file past the
+            // list is still listed; the rows around them stay stored.
             grid.Rows.Add(0.5, null, "break");
+            grid.Rows.Add(3.0, 0, "break", "9");
             update.PerformClick();
             Playout.BreaksGetCount(0, ref nCount);
-            Assert.Equal(2, nCount);
+            Assert.Equal(3, nCount);
+            Assert.Equal(3.0, grid.Rows[2].Cells[0].Value);
 
             // With nothing selected the grid is the schedule; its times are day.month.year whatever the culture.
             Thread.CurrentThread.CurrentCulture = new CultureInfo("en-US");
@@ -211,7 +214,7 @@ namespace SeamlessPlayback2.Tests
             Playout.ScheduleGet(0, ref time, ref nRepeat, ref dblInterval, ref sType, ref sParam);
             Assert.Equal(new[] { 5, 3, 2030, 9, 7, 1 }, new[] { time.nDay, time.nMonth, time.nYear, time.nHour, time.nMinute, nRepeat });
             Assert.Equal("5.3.2030 9:7:0", grid.Rows[0].Cells[0].Value);
-            grid.Rows.Add("6.3.2030 9:7:0", null, 10, "play");
+            grid.Rows.Add("6.3.2030 9:7:0", null, null, "play");
             update.PerformClick();
             Playout.ScheduleGetCount(ref nCount);
             Assert.Equal(2, nCount);
