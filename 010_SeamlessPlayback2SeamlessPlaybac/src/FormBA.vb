@@ -71,8 +71,9 @@ Partial Public Class FormBA
                     For i As Integer = 0 To cnt - 1
                         m_objPlayout.BreaksGet(nIndex, i, dblTime, nRepeat, dblInterval, eventType, eventParam)
                         ' For "break" events a numeric parameter is a playlist file index, and its
-                        ' name fills the fifth column. Any other event leaves that column blank.
-                        If eventType = "break" AndAlso Integer.TryParse(eventParam, nFileIndex) Then
+                        ' name fills the fifth column. Any other event, or an index outside the
+                        ' list, leaves that column blank.
+                        If eventType = "break" AndAlso Integer.TryParse(eventParam, nFileIndex) AndAlso nFileIndex >= 0 AndAlso nFileIndex < m_playlist.Items.Count Then
                             m_objPlayout.GetFileName(nFileIndex, strFileName)
                             ' Values must follow the column order built in
                             ' UpdateControlsBreaksOrSchedule. Breaks rows have five cells and

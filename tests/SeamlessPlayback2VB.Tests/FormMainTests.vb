@@ -463,15 +463,18 @@ Public Class FormMainTests
         Click("button1")
         Dim ba As FormBA = Obj(Of FormBA)("m_formBA")
         Assert.True(ba.Visible)
-        ' Empty repeat and param cells are read as empty; the rows around them stay stored.
+        ' Empty repeat and param cells are read as empty, and a break to a file past the list is
+        ' still listed; the rows around them stay stored.
         Dim grid As DataGridView = Ui.Find(Of DataGridView)(ba, "dataGridBreacs")
         Assert.Equal("Update breaks", Ui.Find(Of Button)(ba, "buttonSetBreacksSch").Text)
         grid.Rows.Add(1.5, 0, "break", "0")
         grid.Rows.Add(0.5, Nothing, "break")
+        grid.Rows.Add(3.0, 0, "break", "9")
         Ui.Find(Of Button)(ba, "buttonSetBreacksSch").PerformClick()
         Dim nCount As Integer = 0
         Playout.BreaksGetCount(0, nCount)
-        Assert.Equal(2, nCount)
+        Assert.Equal(3, nCount)
+        Assert.Equal(CObj(3.0), grid.Rows(2).Cells(0).Value)
         ' With nothing selected the grid is the schedule: times of day, kept in time order.
         Rows(0).Selected = False
         Ui.Pump(50)
