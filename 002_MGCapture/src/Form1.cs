@@ -1029,6 +1029,7 @@ namespace MGCapture
             try
             {
                 m_objMGPreview.Close();
+                m_objMGCapture.Close();
             }
             catch (Exception) { }
         }

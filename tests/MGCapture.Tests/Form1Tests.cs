@@ -239,6 +239,13 @@ namespace MGCapture.Tests
             Assert.Equal(MGCAPTURELib.eMGState.MGS_Stopped, CaptureState());
             Assert.Contains("duration=", File.ReadAllText(Path.Combine(m_sDir, "take_001.mpg")));
             Assert.Empty(Ui.Messages);
+
+            // Closing the window while recording finishes the file.
+            string sLast = Path.Combine(m_sDir, "last.mpg");
+            Ui.AnswerFile(sLast);
+            Control<Button>("buttonStart").PerformClick();
+            m_form.Close();
+            Assert.Contains("duration=", File.ReadAllText(sLast));
         }
 
         [Fact]
